@@ -301,7 +301,7 @@ Partial Friend Class frmMeasMFM3000EN50366Report
             ' get Applicant no
             ' ===============================================
             For intApplicantNo = 1 To gclsApplicant.ItemCount
-                If gclsApplicant.ApplicantNo(intApplicantNo) = gclsCurrentMeasurement.ApplicantNo Then
+                If gclsApplicant.IDNo(intApplicantNo) = gclsCurrentMeasurement.ApplicantNo Then
                     Exit For
                 End If
             Next intApplicantNo

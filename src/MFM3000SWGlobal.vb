@@ -6,6 +6,12 @@ Module MFM3000SWGlobal
 
 #Region "Constants"
     Private Const gcstrModuleName As String = "MFM3000SWGlobal"
+    Friend Const gcControlSTX As String = ChrW(genumCC.STX)
+    Friend Const gcControlETX As String = ChrW(genumCC.ETX)
+    Friend Const gcControlACK As String = ChrW(genumCC.ACK)
+    Friend Const gcControlNACK As String = ChrW(genumCC.NAK)
+    Friend Const gcstrEqual As String = "="
+    Friend Const gcstrSemikolon As String = ";"
 
 #End Region
 
@@ -674,7 +680,7 @@ Module MFM3000SWGlobal
 
     End Sub
 
-    Friend Sub PrinterString(ByRef grphPage As Drawing.Graphics, ByVal strText As String, ByVal fontText As Drawing.Font, ByVal brushText As Drawing.SolidBrush, ByVal sngXpos As Single, ByVal sngYpos As Single, ByVal sngWidth As Single, ByVal alignText As Drawing.StringAlignment, ByVal intRows As Integer)
+    Friend Sub PrinterString(ByRef grphPage As Drawing.Graphics, ByVal strText As String, ByVal fontText As Drawing.Font, ByVal brushText As Drawing.SolidBrush, ByVal sngXpos As Single, ByVal sngYpos As Single, ByVal sngWidth As Single, Optional ByVal alignText As Drawing.StringAlignment = Drawing.StringAlignment.Near, Optional ByVal intRows As Integer = 1)
         '--------------------------------------------------------------------------------
         ' Task	Print string with parameters
 

@@ -96,7 +96,7 @@ Module MFM3000SWReportGlobal
             For i = 1 To gclsApplicant.ItemCount
                 ' If no applicant number matches, intApplicantNo stays 0 and index 0 is used for
                 ' all applicant fields.
-                If gclsApplicant.ApplicantNo(i) = gclsCurrentMeasurement.ApplicantNo Then
+                If gclsApplicant.IDNo(i) = gclsCurrentMeasurement.ApplicantNo Then
                     intApplicantNo = i
                     Exit For
                 End If
@@ -111,9 +111,9 @@ Module MFM3000SWReportGlobal
             doc.Range.Replace(cstrConAdress, gclsApplicant.Adress(intApplicantNo), False, False)
             doc.Range.Replace(cstrConCity, gclsApplicant.City(intApplicantNo), False, False)
             doc.Range.Replace(cstrConCountry, gclsApplicant.Country(intApplicantNo), False, False)
-            doc.Range.Replace(cstrConDesc1, gclsCurrentMeasurement.MeasObjectDesc(1), False, False)
-            doc.Range.Replace(cstrConDesc2, gclsCurrentMeasurement.MeasObjectDesc(2), False, False)
-            doc.Range.Replace(cstrConDesc3, gclsCurrentMeasurement.MeasObjectDesc(3), False, False)
+            doc.Range.Replace(cstrConDesc1, gclsCurrentMeasurement.MeasObjectDescription(1), False, False)
+            doc.Range.Replace(cstrConDesc2, gclsCurrentMeasurement.MeasObjectDescription(2), False, False)
+            doc.Range.Replace(cstrConDesc3, gclsCurrentMeasurement.MeasObjectDescription(3), False, False)
             doc.Range.Replace(cstrConMeasObjectComment1, gclsCurrentMeasurement.MeasObjectComment(1), False, False)
             doc.Range.Replace(cstrConMeasObjectComment2, gclsCurrentMeasurement.MeasObjectComment(2), False, False)
             doc.Range.Replace(cstrConMeasObjectComment3, gclsCurrentMeasurement.MeasObjectComment(3), False, False)

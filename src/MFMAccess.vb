@@ -9,6 +9,7 @@ Module MFMAccess
 #Region "Access members"
 
     Const strModuleName As String = "MFMAccess"
+    Const MAXPOSITIONS As Integer = gcintMaxMeasurementCount
 
 #Region "Functions of the Database Update"
 

@@ -236,6 +236,30 @@ Module PelsalixGlobal
     Friend gintCurrentViewDeviceNo As Integer
     Friend gintCurrentViewBandNo As Integer
 
+    ' Spectrum graph: zoom modes as the instrument reports them, axis ranges and label texts.
+    Friend Const gintZoomMinFreq As Integer = 0
+    Friend Const gintZoomHalfFreq As Integer = 1
+    Friend Const gintZoomSet10kHz As Integer = 2
+    Friend Const gintZoomSet100kHz As Integer = 3
+    Friend Const gintZoomSet1MHz As Integer = 4
+    Friend Const cdblMinFreq As Double = 10
+    Friend Const cdblSet100Hz As Double = 100
+    Friend Const cdblSet1kHz As Double = 1000
+    Friend Const cdblSet10kHz As Double = 10000
+    Friend Const cintHFFieldLimits As Integer = 1
+    Friend Const cdblMinHighField As Double = 10
+    Friend Const cdblMaxHighField As Double = 10000000
+    Friend Const cdblMinPercent As Double = 0.01
+    Friend Const cdblMaxPercent As Double = 10000
+    Friend Const cintAxisFontSize As Integer = 12
+    Friend Const cstrEmpty As String = ""
+    Friend Const cstrFloatFormat0 As String = "0"
+    Friend Const cstrFloatFormatPos2 As String = "0.00"
+    Friend Const cstrHzUnit As String = "Hz"
+    Friend Const cstrkHzUnit As String = "kHz"
+    Friend Const cdblkHzMeasUnit As Double = 1000
+
+
     Friend gflagAck As Boolean
     Friend gflagNAck As Boolean
     Friend gflagBusy As Boolean

@@ -2,6 +2,13 @@ Module USBCommGlobal
 
 #Region "Variables"
     Private Const mstrModuleName As String = "USBCommGlobal"
+    Friend Const STX As Byte = genumCC.STX
+    Friend Const ETX As Byte = genumCC.ETX
+    Friend Const ACK As Byte = genumCC.ACK
+    Friend Const NAK As Byte = genumCC.NAK
+    Friend Const CAN As Byte = genumCC.CAN
+    Friend Const XON As Byte = genumCC.DC1
+    Friend Const XOFF As Byte = genumCC.DC3
 
 #Region "Variables"
 
@@ -26,6 +33,14 @@ Module USBCommGlobal
 #End Region
 
 #Region "Function"
+
+    ''' <summary>
+    ''' Passes a checked frame payload to ReadMFM3000Message, which parses the :SYST:CONFIG= reply
+    ''' into gintInstrumentType and gintSerialNo of the current device.
+    ''' </summary>
+    Friend Sub Read2000GlobalMessage(ByVal strMessage As String)
+        ReadMFM3000Message(Nothing, strMessage)
+    End Sub
 
     Friend Function OpenUSBDevice(ByVal strDeviceName As String, ByVal intBaudRate As Integer) As Boolean
         Dim strProcessName As String = mstrModuleName & "_" & "OpenUSBDevice"

@@ -28,7 +28,7 @@ Class clsApplicant
         ReDim mstrCountry(100)
     End Sub
 
-    Friend Property IDNo(ByVal intIndex As Integer) As Integer
+    Default Friend Property IDNo(ByVal intIndex As Integer) As Integer
         Get
             IDNo = mintIDNo(intIndex)
         End Get

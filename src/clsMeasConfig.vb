@@ -20,7 +20,7 @@ Class clsMeasConfig
     Private mintBurstLength() As Integer
     Private mintMeasInterval() As Integer
 
-    Friend Property Name(ByVal intIndex As Integer) As String
+    Default Friend Property Name(ByVal intIndex As Integer) As String
         Get
             Name = mstrName(intIndex)
         End Get

@@ -151,7 +151,7 @@ Class clsMeasurement
         End Set
     End Property
 
-    Friend Property MeasObjectDescription(ByVal intIndex As Integer) As String
+    Default Friend Property MeasObjectDescription(ByVal intIndex As Integer) As String
         Get
             MeasObjectDescription = System.Convert.ToString(Microsoft.VisualBasic.Left(mstrMeasObjectDescription(intIndex), 100))
         End Get

@@ -83,7 +83,7 @@ Friend Class frmApplicant
         ' This row must stay at index 0 so that combo indices keep matching slot numbers.
         cbxApplicant.Items.Add("New Applicant")
         For intAppl = 1 To gclsApplicant.ItemCount
-            cbxApplicant.Items.Add(gclsApplicant.Item(intAppl).ToString + " " + gclsApplicant.CompanyName(intAppl) + " " + gclsApplicant.Department(intAppl))
+            cbxApplicant.Items.Add(gclsApplicant.IDNo(intAppl).ToString + " " + gclsApplicant.CompanyName(intAppl) + " " + gclsApplicant.Department(intAppl))
         Next intAppl
 
         'select the new/modified item
@@ -128,7 +128,7 @@ Friend Class frmApplicant
             cbxApplicant.Items.Clear()
             cbxApplicant.Items.Add("New Applicant")
             For intAppl = 1 To gclsApplicant.ItemCount
-                cbxApplicant.Items.Add(gclsApplicant.Item(intAppl).ToString + " " + gclsApplicant.CompanyName(intAppl) + " " + gclsApplicant.Department(intAppl))
+                cbxApplicant.Items.Add(gclsApplicant.IDNo(intAppl).ToString + " " + gclsApplicant.CompanyName(intAppl) + " " + gclsApplicant.Department(intAppl))
             Next intAppl
 
             ' Selecting index 0 when no applicants exist raises SelectedIndexChanged. That clears
@@ -181,7 +181,7 @@ Friend Class frmApplicant
     Private Sub btnDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDelete.Click
 
         'delete the applicant from the database:
-        MFMAccess.ApplicantDelete(gclsApplicant.Item(mintApplicant))
+        MFMAccess.ApplicantDelete(gclsApplicant.IDNo(mintApplicant))
 
         'set all variables to 0:
         ClearApplicant()
@@ -202,7 +202,7 @@ Friend Class frmApplicant
             ' Slot 0 is the work slot for a new applicant and is emptied on every selection of row
             ' 0. VB string comparison treats Nothing as "", so closing an untouched new entry does
             ' not ask for confirmation.
-            gclsApplicant.Item(mintApplicant) = 0
+            gclsApplicant.IDNo(mintApplicant) = 0
             gclsApplicant.CompanyName(mintApplicant) = Nothing
             gclsApplicant.Department(mintApplicant) = Nothing
             gclsApplicant.Adress(mintApplicant) = Nothing
@@ -222,7 +222,7 @@ Friend Class frmApplicant
 
         ' Clears slots 0 to 100 inclusive, which is 101 slots.
         For intApplNo = 0 To 100
-            gclsApplicant.Item(intApplNo) = 0
+            gclsApplicant.IDNo(intApplNo) = 0
             gclsApplicant.CompanyName(intApplNo) = Nothing
             gclsApplicant.Department(intApplNo) = Nothing
             gclsApplicant.Adress(intApplNo) = Nothing

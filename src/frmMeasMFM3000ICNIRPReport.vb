@@ -282,7 +282,7 @@ Friend Class frmMeasMFM3000ICNIRPReport
             ' On Exit For, intApplicant is the index of the applicant whose number matches the
             ' current measurement. The applicant fields below use that index.
             For intApplicant = 1 To PelsalixGlobal.gclsApplicant.ItemCount
-                If PelsalixGlobal.gclsApplicant.ApplicantNo(intApplicant) = PelsalixGlobal.gclsCurrentMeasurement.ApplicantNo Then
+                If PelsalixGlobal.gclsApplicant.IDNo(intApplicant) = PelsalixGlobal.gclsCurrentMeasurement.ApplicantNo Then
                     Exit For
                 End If
             Next

@@ -366,7 +366,7 @@ Friend Class frmMeasMFM3000IEC62233Report
                     objMasterDoc.Range.Replace(astrPositionTags(i), gclsCurrentMeasurement.PosDescription(i), False, False)
                 End If
                 If InStr(objMasterDoc.Range.Text, astrPositionRMSValueTags(i)) > 0 Then
-                    objMasterDoc.Range.Replace(astrPositionRMSValueTags(i), gclsCurrentMeasurement.RMSValue(i).ToString, False, False)
+                    objMasterDoc.Range.Replace(astrPositionRMSValueTags(i), gclsCurrentMeasurement.RMSValue(i, 1).ToString, False, False)
                 End If
                 If InStr(objMasterDoc.Range.Text, astrPositionSpectrumTags(i)) > 0 Then
                     ' A hidden spectrum form is created for each position that has a spectrum tag,
@@ -455,7 +455,7 @@ Friend Class frmMeasMFM3000IEC62233Report
                     builder.InsertCell()
                     ' A value of -1 is written as "*". The text replace acts on every "-1" in the
                     ' formatted number.
-                    builder.Writeln(gclsCurrentMeasurement.RMSValue(PosNo).ToString.Replace("-1", "*"))
+                    builder.Writeln(gclsCurrentMeasurement.RMSValue(PosNo, 1).ToString.Replace("-1", "*"))
                     builder.EndRow()
                 End If
             Next PosNo

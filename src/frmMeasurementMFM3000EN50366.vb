@@ -16,6 +16,8 @@ Friend Class frmMeasurementMFM3000EN50366
 	'---------------------------------------------------------------------------
 	'System
 	Private Const cstrModuleName As String = "frmMeasurementMFM3000EN50366"
+	Private Const cSTX As String = ChrW(genumCC.STX)
+	Private Const cETX As String = ChrW(genumCC.ETX)
 	
 	'To avoid automatic save reminder at closing
 	Private mflagProcessed As Boolean

@@ -9,6 +9,8 @@ Friend Class frmMeasurementMFM3000ICNIRP
 
     'Modul name
     Const cstrModulname As String = "frmMeasurementMFM3000ICNIRP"
+    Const cMFMSTX As String = ChrW(genumCC.STX)
+    Const cMFMETX As String = ChrW(genumCC.ETX)
     'Private variables
     Private blnSaved As Boolean
     ''' <summary>
@@ -62,9 +64,9 @@ Friend Class frmMeasurementMFM3000ICNIRP
         'write form input to classes
         gclsCurrentMeasurement.Description = tbxDescription.Text
         gclsCurrentMeasurement.MeasDate = MeasDateTimePicker.Value
-        gclsCurrentMeasurement.Location(1) = tbxMeasObjectLocation_1.Text
-        gclsCurrentMeasurement.Location(2) = tbxMeasObjectLocation_2.Text
-        gclsCurrentMeasurement.Location(3) = tbxMeasObjectLocation_3.Text
+        gclsCurrentMeasurement.MeasObjectDescription(1) = tbxMeasObjectLocation_1.Text
+        gclsCurrentMeasurement.MeasObjectDescription(2) = tbxMeasObjectLocation_2.Text
+        gclsCurrentMeasurement.MeasObjectDescription(3) = tbxMeasObjectLocation_3.Text
         gclsCurrentMeasurement.MeasObjectComment(1) = (tbxMeasObjectComment_1.Text)
         gclsCurrentMeasurement.MeasObjectComment(2) = (tbxMeasObjectComment_2.Text)
         gclsCurrentMeasurement.MeasObjectComment(3) = (tbxMeasObjectComment_3.Text)
@@ -220,9 +222,9 @@ Friend Class frmMeasurementMFM3000ICNIRP
         ' A date before DateTimePicker.MinDate (1753) throws here. When called from Load the
         ' exception is logged there, and the fields below stay unfilled.
         MeasDateTimePicker.Value = gclsCurrentMeasurement.MeasDate
-        tbxMeasObjectLocation_1.Text = gclsCurrentMeasurement.Location(1)
-        tbxMeasObjectLocation_2.Text = gclsCurrentMeasurement.Location(2)
-        tbxMeasObjectLocation_3.Text = gclsCurrentMeasurement.Location(3)
+        tbxMeasObjectLocation_1.Text = gclsCurrentMeasurement.MeasObjectDescription(1)
+        tbxMeasObjectLocation_2.Text = gclsCurrentMeasurement.MeasObjectDescription(2)
+        tbxMeasObjectLocation_3.Text = gclsCurrentMeasurement.MeasObjectDescription(3)
         tbxMeasObjectComment_1.Text = gclsCurrentMeasurement.MeasObjectComment(1)
         tbxMeasObjectComment_2.Text = gclsCurrentMeasurement.MeasObjectComment(2)
         tbxMeasObjectComment_3.Text = gclsCurrentMeasurement.MeasObjectComment(3)

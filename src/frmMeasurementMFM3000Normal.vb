@@ -273,7 +273,7 @@ Private Sub btnClose_Click(ByVal eventSender As System.Object, ByVal eventArgs A
         For intIndex = 1 To gclsApplicant.ItemCount
             ' Applicant entries are 1-based. The first match wins. With no match, tbxApplicant
             ' keeps its previous text.
-            If gclsApplicant.AppNo(intIndex) = gclsCurrentMeasurement.ApplicantNo Then
+            If gclsApplicant.IDNo(intIndex) = gclsCurrentMeasurement.ApplicantNo Then
                 tbxApplicant.Text = gclsApplicant.CompanyName(intIndex) & " " & gclsApplicant.Department(intIndex)
                 Exit For
             End If

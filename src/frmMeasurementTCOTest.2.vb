@@ -225,7 +225,7 @@ Partial Friend Class frmMeasurementTCOTest
         tbxDescription.Text = gclsCurrentMeasurement.Description
         'find applicants index and load data
         For ApplicantIndex = 1 To gclsApplicant.ItemCount
-            If gclsApplicant.CompanyNo(ApplicantIndex) = gclsCurrentMeasurement.ApplicantNo Then
+            If gclsApplicant.IDNo(ApplicantIndex) = gclsCurrentMeasurement.ApplicantNo Then
                 tbxApplicant.Text = gclsApplicant.CompanyName(ApplicantIndex) & " " & gclsApplicant.Department(ApplicantIndex)
                 Exit For
             End If

@@ -62,7 +62,7 @@ Friend Class frmNewMeasMFM3000EN50366
             ' SelectedIndex is zero-based, while gclsApplicant items are numbered from 1 and fill
             ' the combo box in the same order, so the third entry (index 2) maps to Item(3). With
             ' nothing selected, SelectedIndex is -1 and this asks for Item(0).
-            gclsCurrentMeasurement.ApplicantNo = gclsApplicant.Item(cbxApplicant.SelectedIndex + 1)
+            gclsCurrentMeasurement.ApplicantNo = gclsApplicant.IDNo(cbxApplicant.SelectedIndex + 1)
             gclsCurrentMeasurement.Description = tbxDescription.Text
             gclsCurrentMeasurement.MeasObjectBrand = tbxMeasObjectBrand.Text
             gclsCurrentMeasurement.MeasObjectType = tbxMeasObjectType.Text
@@ -153,7 +153,7 @@ Friend Class frmNewMeasMFM3000EN50366
             ' the selected index back by position.
             For intApplicantNo = 1 To gclsApplicant.ItemCount
 
-                cbxApplicant.Items.Add(gclsApplicant.Item(intApplicantNo).ToString + " " + gclsApplicant.CompanyName(intApplicantNo) + " " + gclsApplicant.Department(intApplicantNo))
+                cbxApplicant.Items.Add(gclsApplicant.IDNo(intApplicantNo).ToString + " " + gclsApplicant.CompanyName(intApplicantNo) + " " + gclsApplicant.Department(intApplicantNo))
 
             Next intApplicantNo
 

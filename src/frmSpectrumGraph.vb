@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Shows the spectrum of the current view position and band, read throughout from
-''' gclsCurrentMeasurement, gintCurrentViewPositionNo and gintCurrentBand.
+''' gclsCurrentMeasurement, gintCurrentViewPositionNo and gintCurrentViewBandNo.
 ''' </summary>
 Friend Class frmSpectrumGraph
 	Inherits System.Windows.Forms.Form
@@ -27,7 +27,7 @@ Friend Class frmSpectrumGraph
 		Try
             ' The standard name is looked up by the band's standard number for the current
             ' position and band.
-            Text = "Spectrum for measurement " & PelsalixGlobal.gclsCurrentMeasurement.Description & " according to " & PelsalixGlobal.gstrMeasStandard(PelsalixGlobal.gclsCurrentMeasurement.BandStandardNo(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand))
+            Text = "Spectrum for measurement " & PelsalixGlobal.gclsCurrentMeasurement.Description & " according to " & PelsalixGlobal.gstrMeasStandard(PelsalixGlobal.gclsCurrentMeasurement.BandStandardNo(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo))
 
             TChart1.Cursor = Cursors.Cross
             ' The offsets leave room for the button row and must match those in
@@ -98,23 +98,23 @@ Friend Class frmSpectrumGraph
 
                 ' The loop variable is the raw data position (1 to 295), not a pixel. This row's X
                 ' and Y are both derived from it.
-                mintMeasValue = PelsalixGlobal.gclsCurrentMeasurement.MeasValue(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand, mintRowCounter)
+                mintMeasValue = PelsalixGlobal.gclsCurrentMeasurement.MeasValue(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo, mintRowCounter)
 
                 ' computing the Row value for X axis depending on current zoom mode
                 ' the mintRowCounter variable is not pixel value but the raw data position
-                If PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomMinFreq Then
+                If PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomMinFreq Then
                     '  computing the Row Value for X axis
                     mdrowLineGraph("XData") = 5 * 10 ^ ((mintRowCounter - 1) / 59.96)
-                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomHalfFreq Then
+                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomHalfFreq Then
                     ' for current Half Frequency mode : there are 295 data points for array
                     mdrowLineGraph("XData") = 5 + (mintRowCounter - 1) / 295 * 395
-                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomSet10kHz Then
+                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomSet10kHz Then
                     ' computing for current 10 Hz Box mode : there are 295 data points for array
                     mdrowLineGraph("XData") = 100 * 10 ^ ((mintRowCounter - 1) / 183.5)
-                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomSet100kHz Then
+                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomSet100kHz Then
                     ' computing for current 100 Hz Box mode : there are 295 data points for array
                     mdrowLineGraph("XData") = 1000 * 10 ^ ((mintRowCounter - 1) / 183.5)
-                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomSet1MHz Then
+                ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomSet1MHz Then
                     ' Same 183.5-rows-per-decade spacing, scaled by 10000. Row 295 gives about
                     ' 400,000, matching the 400kHz top label. If the zoom mode matches none of
                     ' these branches, XData stays unset (DBNull) in every row.
@@ -126,7 +126,7 @@ Friend Class frmSpectrumGraph
                     ' A raw value of 0 is plotted as 0, not the formula's base value of 10 or
                     ' 0.01.
                     mdrowLineGraph("YData") = 0
-                ElseIf (PelsalixGlobal.gclsCurrentMeasurement.BandStandardNo(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = PelsalixGlobal.cintHFFieldLimits) Then
+                ElseIf (PelsalixGlobal.gclsCurrentMeasurement.BandStandardNo(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = PelsalixGlobal.cintHFFieldLimits) Then
                     ' Each 23 raw steps is one decade. A raw value of 23 gives 100 and 46 gives
                     ' 1000. The lowest label reads "10nT", the same value this formula gives for a
                     ' raw value of 0.
@@ -147,7 +147,7 @@ Friend Class frmSpectrumGraph
 
             ' Half-frequency X values are linearly spaced, so only that mode uses a linear bottom
             ' axis. Every other mode spaces its points in powers of ten.
-            If PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomHalfFreq Then
+            If PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomHalfFreq Then
                 TChart1.Axes.Bottom.Logarithmic = False
             Else
                 TChart1.Axes.Bottom.Logarithmic = True
@@ -166,7 +166,7 @@ Friend Class frmSpectrumGraph
 
             ' setting the X axis label unit depending on current zooming mode
             TChart1.Axes.Bottom.Labels.Items.Clear()
-            If PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomMinFreq Then
+            If PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomMinFreq Then
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq, "10Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 2, "20Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 4, "40Hz")
@@ -182,7 +182,7 @@ Friend Class frmSpectrumGraph
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 10000, "100kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 20000, "200kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 40000, "400kHz")
-            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomHalfFreq Then
+            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomHalfFreq Then
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq, "10Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 5, "50Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 10, "100Hz")
@@ -192,14 +192,14 @@ Friend Class frmSpectrumGraph
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 30, "300Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 35, "350Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblMinFreq * 40, "400Hz")
-            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomSet10kHz Then
+            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomSet10kHz Then
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet100Hz, "100Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet100Hz * 2, "200Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet100Hz * 4, "400Hz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet100Hz * 10, "1kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet100Hz * 20, "2kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet100Hz * 40, "4kHz")
-            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomSet100kHz Then
+            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomSet100kHz Then
                 ' setting the measuring unit on bottom Axis
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet1kHz, "1kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet1kHz * 2, "2kHz")
@@ -207,7 +207,7 @@ Friend Class frmSpectrumGraph
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet1kHz * 10, "10kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet1kHz * 20, "20kHz")
                 TChart1.Axes.Bottom.Labels.Items.Add(cdblSet1kHz * 40, "40kHz")
-            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = gintZoomSet1MHz Then
+            ElseIf PelsalixGlobal.gclsCurrentMeasurement.ZoomMode(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = gintZoomSet1MHz Then
                  ' setting the measuring unit on bottom Axis
                  TChart1.Axes.Bottom.Labels.Items.Add(cdblSet10kHz, "10kHz")
                  TChart1.Axes.Bottom.Labels.Items.Add(cdblSet10kHz * 2, "20kHz")
@@ -240,7 +240,7 @@ Friend Class frmSpectrumGraph
             TChart1.Axes.Left.Labels.Items.Clear()
 
             ' setting the min and max value for Y axis restriction
-            If PelsalixGlobal.gclsCurrentMeasurement.BandStandardNo(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentBand) = PelsalixGlobal.cintHFFieldLimits Then
+            If PelsalixGlobal.gclsCurrentMeasurement.BandStandardNo(PelsalixGlobal.gintCurrentViewPositionNo, PelsalixGlobal.gintCurrentViewBandNo) = PelsalixGlobal.cintHFFieldLimits Then
                 TChart1.Axes.Left.Minimum = PelsalixGlobal.cdblMinHighField
                 TChart1.Axes.Left.Maximum = PelsalixGlobal.cdblMaxHighField
 
@@ -433,44 +433,44 @@ Friend Class frmSpectrumGraph
             mstrHeaderString = "Measurement Position # " & gintCurrentViewPositionNo.ToString & "     " & gclsCurrentMeasurement.PosDescription(gintCurrentViewPositionNo)
 
             ' adding the result values to the header
-            If gclsCurrentMeasurement.BandStandardNo(gintCurrentViewPositionNo, gintCurrentBand) = PelsalixGlobal.cintHFFieldLimits Then
+            If gclsCurrentMeasurement.BandStandardNo(gintCurrentViewPositionNo, gintCurrentViewBandNo) = PelsalixGlobal.cintHFFieldLimits Then
 
                 ' Limits above 1000 are divided by cdblkHzMeasUnit and keep decimals. Limits of
                 ' 1000 and below are shown as whole Hz.
-                If gclsCurrentMeasurement.LowFreqLimit(gintCurrentViewPositionNo, gintCurrentBand) > 1000 Then
-                    mdblLowerFrq = gclsCurrentMeasurement.LowFreqLimit(gintCurrentViewPositionNo, gintCurrentBand) / cdblkHzMeasUnit
+                If gclsCurrentMeasurement.LowFreqLimit(gintCurrentViewPositionNo, gintCurrentViewBandNo) > 1000 Then
+                    mdblLowerFrq = gclsCurrentMeasurement.LowFreqLimit(gintCurrentViewPositionNo, gintCurrentViewBandNo) / cdblkHzMeasUnit
                     mstrLowBandFreq = mdblLowerFrq.ToString & cstrkHzUnit
                 Else
-                    mintLowerFrq = gclsCurrentMeasurement.LowFreqLimit(gintCurrentViewPositionNo, gintCurrentBand)
+                    mintLowerFrq = gclsCurrentMeasurement.LowFreqLimit(gintCurrentViewPositionNo, gintCurrentViewBandNo)
                     mstrLowBandFreq = mintLowerFrq.ToString & cstrHzUnit
                 End If
 
 
                 ' The low-limit variables are reused here for the high limit.
-                If gclsCurrentMeasurement.HighFreqLimit(gintCurrentViewPositionNo, gintCurrentBand) > 1000 Then
-                    mdblLowerFrq = gclsCurrentMeasurement.HighFreqLimit(gintCurrentViewPositionNo, gintCurrentBand) / cdblkHzMeasUnit
+                If gclsCurrentMeasurement.HighFreqLimit(gintCurrentViewPositionNo, gintCurrentViewBandNo) > 1000 Then
+                    mdblLowerFrq = gclsCurrentMeasurement.HighFreqLimit(gintCurrentViewPositionNo, gintCurrentViewBandNo) / cdblkHzMeasUnit
                     mstrHighBandFreq = mdblLowerFrq.ToString & cstrkHzUnit
                 Else
-                    mintLowerFrq = gclsCurrentMeasurement.HighFreqLimit(gintCurrentViewPositionNo, gintCurrentBand)
+                    mintLowerFrq = gclsCurrentMeasurement.HighFreqLimit(gintCurrentViewPositionNo, gintCurrentViewBandNo)
                     mstrHighBandFreq = mintLowerFrq.ToString & cstrHzUnit
                 End If
 
                 ' The unit picked here also suffixes both footer values.
                 mstrMeasUnit = "nT"
-                mstrHeaderString = mstrHeaderString & "     RMS-Value: " & gclsCurrentMeasurement.RMSValue(gintCurrentViewPositionNo, gintCurrentBand).ToString & mstrMeasUnit
+                mstrHeaderString = mstrHeaderString & "     RMS-Value: " & gclsCurrentMeasurement.RMSValue(gintCurrentViewPositionNo, gintCurrentViewBandNo).ToString & mstrMeasUnit
                 mstrHeaderString = mstrHeaderString & "     Band width: " & mstrLowBandFreq & " - " & mstrHighBandFreq
             Else
                 mstrMeasUnit = "%"
-                mstrHeaderString = mstrHeaderString & "     Weighted result: " & gclsCurrentMeasurement.RMSValue(gintCurrentViewPositionNo, gintCurrentBand).ToString & mstrMeasUnit
+                mstrHeaderString = mstrHeaderString & "     Weighted result: " & gclsCurrentMeasurement.RMSValue(gintCurrentViewPositionNo, gintCurrentViewBandNo).ToString & mstrMeasUnit
             End If
 
             ' setting footer (02) value
-            mstrFooter02 = "Largest signal: " & gclsCurrentMeasurement.HighValue(gintCurrentViewPositionNo, gintCurrentBand).ToString & mstrMeasUnit
-            mstrUnit = Format(gclsCurrentMeasurement.FreqHiValue(gintCurrentViewPositionNo, gintCurrentBand), cstrFloatFormatPos2) & cstrHzUnit
+            mstrFooter02 = "Largest signal: " & gclsCurrentMeasurement.HighValue(gintCurrentViewPositionNo, gintCurrentViewBandNo).ToString & mstrMeasUnit
+            mstrUnit = Format(gclsCurrentMeasurement.FreqHiValue(gintCurrentViewPositionNo, gintCurrentViewBandNo), cstrFloatFormatPos2) & cstrHzUnit
             mstrFooter02 = mstrFooter02 & " / " & mstrUnit
 
-            mstrFooter02 = mstrFooter02 & "     2nd largest signal: " & gclsCurrentMeasurement.SecondValue(gintCurrentViewPositionNo, gintCurrentBand).ToString & mstrMeasUnit
-            mstrUnit = Format(gclsCurrentMeasurement.FreqSecondValue(gintCurrentViewPositionNo, gintCurrentBand), cstrFloatFormatPos2) & cstrHzUnit
+            mstrFooter02 = mstrFooter02 & "     2nd largest signal: " & gclsCurrentMeasurement.SecondValue(gintCurrentViewPositionNo, gintCurrentViewBandNo).ToString & mstrMeasUnit
+            mstrUnit = Format(gclsCurrentMeasurement.FreqSecondValue(gintCurrentViewPositionNo, gintCurrentViewBandNo), cstrFloatFormatPos2) & cstrHzUnit
             mstrFooter02 = mstrFooter02 & " / " & mstrUnit
 
             ' arrangeing the header string
