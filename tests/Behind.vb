@@ -1,4 +1,5 @@
 Imports System.Runtime.CompilerServices
+Imports System.Linq
 Imports BelreRio.PelsalixGlobal
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -60,5 +61,44 @@ Friend Module Behind
         mnuItem.PerformClick()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>Texts of the message boxes that Answer has answered, in order.</summary>
+    Friend ReadOnly Messages As New List(Of String)
+    Private ReadOnly mqueAnswers As New Queue(Of String)
+    Private WithEvents mtmrAnswer As Timer
+
+    ''' <summary>
+    ''' Answers the next modal windows as a user does: a message box by the button text given
+    ''' ("OK", "Yes", "No"), a file or print dialog by a file name typed into it (or "" for its
+    ''' default) and its accept button.
+    ''' </summary>
+    Friend Sub Answer(ParamArray astrAnswers() As String)
+        For Each strAnswer In astrAnswers
+            mqueAnswers.Enqueue(strAnswer)
+        Next
+        If mtmrAnswer Is Nothing Then mtmrAnswer = New Timer With {.Interval = 50}
+        mtmrAnswer.Start()
+    End Sub
+
+    Private Sub mtmrAnswer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmrAnswer.Tick
+        If mqueAnswers.Count = 0 Then mtmrAnswer.Stop() : Exit Sub
+        For Each frmDialog As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not frmDialog.Modal OrElse Not frmDialog.Visible Then Continue For
+            Dim strAnswer = mqueAnswers.Dequeue()
+            Dim fldText = frmDialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If fldText IsNot Nothing Then
+                Messages.Add(CStr(fldText.GetValue(frmDialog)))
+                Controls(frmDialog).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = strAnswer).PerformClick()
+            Else
+                If strAnswer <> "" Then Controls(frmDialog).OfType(Of ComboBox).First().Text = strAnswer
+                CType(frmDialog.AcceptButton, Button).PerformClick()
+            End If
+            Exit For
+        Next
+    End Sub
+
+    Friend Function Controls(ByVal ctlParent As Control) As IEnumerable(Of Control)
+        Return ctlParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
+    End Function
 
 End Module

@@ -32,3 +32,66 @@ Public Class StartTests
     End Sub
 
 End Class
+
+Public Class StartProcessTests
+
+    <Fact>
+    Public Sub FirstStartCreatesRegistryKeyInEnglishAndStopsAtReportLicence()
+        Dim strKey = "SOFTWARE\Pelsalix\MFM3000"
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(strKey, False)
+        Dim strLog = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BelreRioError.log")
+        If File.Exists(strLog) Then File.Delete(strLog)
+        Dim objStart As New ProcessStartInfo("mono", "BelreRio.exe") With {
+            .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False}
+        Dim objProcess = Process.Start(objStart)
+        Try
+            Dim rgKey As Microsoft.Win32.RegistryKey = Nothing
+            For intWait = 1 To 100
+                rgKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strKey)
+                If rgKey IsNot Nothing AndAlso rgKey.GetValue("ViewLanguageNo") IsNot Nothing Then Exit For
+                Threading.Thread.Sleep(200)
+            Next
+            Assert.Equal("2", CStr(rgKey.GetValue("ViewLanguageNo")))
+            ' The program waits in its message box about the licence: it is still running.
+            Threading.Thread.Sleep(1000)
+            Assert.False(objProcess.HasExited)
+        Finally
+            objProcess.Kill()
+        End Try
+    End Sub
+
+End Class
+
+Public Class MenuTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram()
+    End Sub
+
+    <Fact>
+    Public Sub NewMeasurementWithoutDatabaseSaysSo()
+        StartProgram()
+        Messages.Clear()
+        Answer("OK")
+        Click(gfrmMain.mnuFileNew1)
+        Assert.Equal({"No database is attached!"}, Messages)
+        Assert.Null(gfrmNewMeasMFM3000Normal)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsVersionFromAssembly()
+        StartProgram()
+        Click(gfrmMain.mnuInfoAbout)
+        Assert.Equal("Version 3.0.0.0", gfrmInfo.lblVersion.Text)
+        Assert.NotNull(gfrmInfo.imgLogotype.Image)
+    End Sub
+
+    <Fact>
+    Public Sub ExitClosesTheProgram()
+        StartProgram()
+        Click(gfrmMain.mnuFileExit)
+        Assert.True(gfrmMain.IsDisposed)
+    End Sub
+
+End Class

@@ -142,12 +142,6 @@ Namespace Steema.TeeChart
                 g.Restore(state)
             End If
 
-            ' The rectangle being dragged for a zoom.
-            If Not chart.ZoomRectangle.IsEmpty Then
-                Dim dash As New System.Drawing.Pen(Color.Black)
-                dash.DashStyle = DashStyle.Dot
-                g.DrawRectangle(dash, chart.ZoomRectangle)
-            End If
             Return pane
         End Function
 

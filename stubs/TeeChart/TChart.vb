@@ -1,7 +1,7 @@
 ' Stand-in for the Steema TeeChart chart library, drawing through ZedGraph/GDI+: the TChart
 ' control, its Chart (the series list) and the image export. The control paints itself and the
 ' export draws into a Bitmap of the asked size, so a chart on a form that was never shown exports
-' the same picture (ChartPainter.vb does the drawing).
+' the same picture (ChartPainter.vb does the drawing). Dragging the mouse zooms and pans.
 Imports System.Drawing
 Imports System.Drawing.Imaging
 Imports System.Windows.Forms
@@ -164,9 +164,14 @@ Namespace Steema.TeeChart
         Private ReadOnly mobjPanning As New Scroll
         Private ReadOnly mobjPrinter As New TeePrinter
         Private ReadOnly mobjExport As Export
-        ' Set by ChartPainter: the last drawn plot, for turning mouse positions into axis values.
-        Friend LastPane As ZedGraph.GraphPane
-        Friend ZoomRectangle As Rectangle
+        ' The plot last painted on screen, for turning mouse positions into axis values.
+        Private mobjLastPane As ZedGraph.GraphPane
+        ' Mouse drag: the left button zooms, the right one pans.
+        Private mbtnDrag As MouseButtons = MouseButtons.None
+        Private mptDrag As Point
+        Private mrectZoom As Rectangle
+        ' Automatic, Minimum, Maximum of the bottom and left axes before the first zoom or pan.
+        Private marrUnzoomed As Object()
 
         Public Sub New()
             mobjChart = New Chart(Me)
@@ -266,8 +271,96 @@ Namespace Steema.TeeChart
         End Property
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            ChartPainter.Draw(Me, e.Graphics, ClientRectangle)
+            mobjLastPane = ChartPainter.Draw(Me, e.Graphics, ClientRectangle)
+            If Not mrectZoom.IsEmpty Then
+                Using pen As New System.Drawing.Pen(Color.Black)
+                    pen.DashStyle = Drawing2D.DashStyle.Dot
+                    e.Graphics.DrawRectangle(pen, mrectZoom)
+                End Using
+            End If
             MyBase.OnPaint(e)
+        End Sub
+
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            If mobjLastPane IsNot Nothing AndAlso (e.Button = MouseButtons.Left OrElse e.Button = MouseButtons.Right) Then
+                mbtnDrag = e.Button
+                mptDrag = e.Location
+            End If
+            MyBase.OnMouseDown(e)
+        End Sub
+
+        Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+            If mbtnDrag = MouseButtons.Left Then
+                mrectZoom = Rectangle.FromLTRB(Math.Min(mptDrag.X, e.X), Math.Min(mptDrag.Y, e.Y), Math.Max(mptDrag.X, e.X), Math.Max(mptDrag.Y, e.Y))
+                Invalidate()
+            ElseIf mbtnDrag = MouseButtons.Right AndAlso mobjPanning.Allow <> ScrollModes.None Then
+                Pan(mptDrag, e.Location)
+                mptDrag = e.Location
+                Invalidate()
+            End If
+            MyBase.OnMouseMove(e)
+        End Sub
+
+        ''' <summary>A drag to the right and down zooms into the dragged rectangle (only along
+        ''' Zoom.Direction); a drag to the left or up goes back to the axes before any zoom.</summary>
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            If mbtnDrag = MouseButtons.Left Then
+                mrectZoom = Rectangle.Empty
+                If e.X > mptDrag.X + 3 AndAlso e.Y > mptDrag.Y + 3 Then
+                    Dim x1, y1, x2, y2 As Double
+                    mobjLastPane.ReverseTransform(New PointF(mptDrag.X, mptDrag.Y), x1, y1)
+                    mobjLastPane.ReverseTransform(New PointF(e.X, e.Y), x2, y2)
+                    KeepUnzoomed()
+                    If mobjZoom.Direction <> ZoomDirections.Vertical Then SetRange(mobjAxes.Bottom, x1, x2)
+                    If mobjZoom.Direction <> ZoomDirections.Horizontal Then SetRange(mobjAxes.Left, y1, y2)
+                ElseIf (e.X < mptDrag.X - 3 OrElse e.Y < mptDrag.Y - 3) AndAlso marrUnzoomed IsNot Nothing Then
+                    mobjAxes.Bottom.Automatic = marrUnzoomed(0)
+                    mobjAxes.Bottom.Minimum = marrUnzoomed(1)
+                    mobjAxes.Bottom.Maximum = marrUnzoomed(2)
+                    mobjAxes.Left.Automatic = marrUnzoomed(3)
+                    mobjAxes.Left.Minimum = marrUnzoomed(4)
+                    mobjAxes.Left.Maximum = marrUnzoomed(5)
+                    marrUnzoomed = Nothing
+                End If
+                Invalidate()
+            End If
+            mbtnDrag = MouseButtons.None
+            MyBase.OnMouseUp(e)
+        End Sub
+
+        ''' <summary>Moves the axes (only along Panning.Allow) so that the value under the mouse
+        ''' follows it.</summary>
+        Private Sub Pan(ByVal fromPoint As Point, ByVal toPoint As Point)
+            Dim x1, y1, x2, y2 As Double
+            mobjLastPane.ReverseTransform(New PointF(fromPoint.X, fromPoint.Y), x1, y1)
+            mobjLastPane.ReverseTransform(New PointF(toPoint.X, toPoint.Y), x2, y2)
+            KeepUnzoomed()
+            If mobjPanning.Allow = ScrollModes.Horizontal OrElse mobjPanning.Allow = ScrollModes.Both Then
+                ShiftRange(mobjAxes.Bottom, mobjLastPane.XAxis.Scale, x1, x2)
+            End If
+            If mobjPanning.Allow = ScrollModes.Vertical OrElse mobjPanning.Allow = ScrollModes.Both Then
+                ShiftRange(mobjAxes.Left, mobjLastPane.YAxis.Scale, y1, y2)
+            End If
+        End Sub
+
+        Private Sub KeepUnzoomed()
+            If marrUnzoomed Is Nothing Then
+                marrUnzoomed = New Object() {mobjAxes.Bottom.Automatic, mobjAxes.Bottom.Minimum, mobjAxes.Bottom.Maximum, mobjAxes.Left.Automatic, mobjAxes.Left.Minimum, mobjAxes.Left.Maximum}
+            End If
+        End Sub
+
+        Private Shared Sub SetRange(ByVal axis As Axis, ByVal a As Double, ByVal b As Double)
+            axis.Automatic = False
+            axis.Minimum = Math.Min(a, b)
+            axis.Maximum = Math.Max(a, b)
+        End Sub
+
+        Private Shared Sub ShiftRange(ByVal axis As Axis, ByVal scale As ZedGraph.Scale, ByVal fromValue As Double, ByVal toValue As Double)
+            If scale.IsLog Then
+                SetRange(axis, scale.Min * fromValue / toValue, scale.Max * fromValue / toValue)
+            Else
+                SetRange(axis, scale.Min + fromValue - toValue, scale.Max + fromValue - toValue)
+            End If
         End Sub
 
     End Class
