@@ -1,5 +1,6 @@
 Imports BelreRio.PelsalixGlobal
 Imports BelreRio.LanguageGlobal
+Imports BelreRio.MFMAccess
 
 Public Class StartTests
     Implements IDisposable
@@ -92,6 +93,26 @@ Public Class MenuTests
         StartProgram()
         Click(gfrmMain.mnuFileExit)
         Assert.True(gfrmMain.IsDisposed)
+    End Sub
+
+End Class
+
+Public Class StoragePathTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopProgram()
+    End Sub
+
+    <Fact>
+    Public Sub StoredMeasurementsPathIsWrittenToRegistry()
+        StartProgram()
+        Dim rgKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(gstrRegistryPath)
+        rgKey.SetValue("MeasStoragePath", "")
+        Answer("")
+        Click(gfrmMain.mnuFileConfigStoragePath)
+        rgKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(gstrRegistryPath)
+        Assert.Equal(Folder, CStr(rgKey.GetValue("MeasStoragePath")))
     End Sub
 
 End Class

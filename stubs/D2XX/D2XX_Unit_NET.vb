@@ -37,7 +37,8 @@ Module D2XX_Unit_NET
     Private mlstRxQueue As New List(Of Byte)
 
     Friend Function FT_GetNumberOfDevices(ByRef intNumberOfDevices As Integer, ByVal strArg As String, ByVal intFlags As Integer) As Integer
-        intNumberOfDevices = 1
+        ' An empty FTSerial in the settings means no device is attached.
+        intNumberOfDevices = If(MFM3000Simulator.FTSerial = "", 0, 1)
         Return FT_OK
     End Function
 

@@ -249,7 +249,7 @@ Friend Class MFM3000Simulator
         Next
         For intLine = 0 To dblAmp.Length - 1
             ' RMS, highest and second value count the lines inside the band limits.
-            If dblLineFreq(intLine) >= LowFreq And dblLineFreq(intLine) <= HighFreq Then
+            If dblAmp(intLine) > 0 And dblLineFreq(intLine) >= LowFreq And dblLineFreq(intLine) <= HighFreq Then
                 dblSum = dblSum + dblAmp(intLine) ^ 2
                 If intFirst < 0 OrElse dblAmp(intLine) > dblAmp(intFirst) Then
                     intSecond = intFirst

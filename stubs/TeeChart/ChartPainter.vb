@@ -1,7 +1,8 @@
 ' Stand-in for the Steema TeeChart chart library, drawing through ZedGraph/GDI+: draws a TChart
-' into any Graphics (the control's or an export Bitmap's) and returns the ZedGraph pane it drew. ZedGraph draws the plot (scales, grid,
-' automatic labels, series); GDI+ draws the header, the footer, the axis titles and the custom
-' label items, which take the place of an axis's own labels as soon as there are any.
+' into any Graphics (the control's or an export Bitmap's) and returns the ZedGraph pane it drew.
+' ZedGraph draws the plot (scales, grid, automatic labels, series); GDI+ draws the header, the
+' footer, the axis titles and the custom label items, which take the place of an axis's own labels
+' as soon as there are any.
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Collections.Generic

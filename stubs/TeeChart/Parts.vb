@@ -1,7 +1,9 @@
 ' Stand-in for the Steema TeeChart chart library, drawing through ZedGraph/GDI+: the parts of a
 ' chart that the program's designers and code set (aspect, axes, titles, legend, panel, walls,
-' zoom, panning, printer), with only the members they use. What TChart draws reads the axes and
-' the titles; the rest is stored as the designers set it.
+' zoom, panning, printer), with only the members they use. The drawing reads the axes (range,
+' logarithmic, labels, ticks, grid, titles), the header and footer and the panel colour; the rest
+' (aspect, legend, walls, shadows, bevels, gradients, sub-titles, printer) is only stored: the
+' charts are drawn flat, without legend, on a white panel.
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 
@@ -67,6 +69,7 @@ Namespace Steema.TeeChart
         End Function
     End Class
 
+    ' Stored only: every chart is drawn in 2-D.
     Public Class Aspect
         Public ElevationFloat As Double
         Public RotationFloat As Double
@@ -118,7 +121,7 @@ Namespace Steema.TeeChart
     Public Class AxisLabels
         Public ReadOnly Font As New ChartFont
         Public ReadOnly Shadow As New Shadow
-        ' Minimum room between automatic labels, in percent of a label's size.
+        ' Stored only, like TickOnLabelsOnly and LogarithmicBase (always 10) on Axis.
         Public Separation As Integer = 10
         Public Exponent As Boolean
         Public ValueFormat As String = "#,##0.###"

@@ -7,26 +7,21 @@ Imports System.Drawing
 Namespace Steema.TeeChart.Styles
 
     Public Enum ValueListOrder
-        None
         Ascending
-        Descending
     End Enum
 
     Public Enum ArrowHeadStyles
         None
-        Line
-        Solid
     End Enum
 
     Public Enum PointerStyles
         Rectangle
-        Circle
-        Triangle
     End Enum
 
     Public Class ValueList
         Public DataMember As String = ""
-        Public Order As ValueListOrder = ValueListOrder.None
+        ' Stored only: the points are drawn in the table's order.
+        Public Order As ValueListOrder = ValueListOrder.Ascending
         Public DateTime As Boolean
         Friend ReadOnly Values As New System.Collections.Generic.List(Of Double)
     End Class
@@ -59,11 +54,9 @@ Namespace Steema.TeeChart.Styles
         Private mobjDataSource As Object
 
         Public Sub New()
-            XValues.Order = ValueListOrder.Ascending
         End Sub
 
         Public Sub New(ByVal chart As Chart)
-            Me.New()
             chart.Series.Add(Me)
         End Sub
 
@@ -105,6 +98,7 @@ Namespace Steema.TeeChart.Styles
     ''' <summary>Steps: each value is a filled bar from its X to the next point's X.</summary>
     Public Class Histogram
         Inherits Series
+        ' Stored only: the series is drawn in Color.
         Public ReadOnly Brush As New ChartBrush
         Public ReadOnly LinePen As New ChartPen
         Public ReadOnly LinesPen As New ChartPen

@@ -53,13 +53,16 @@ Namespace Steema.TeeChart
                 Using g As Graphics = Graphics.FromImage(bmp)
                     ChartPainter.Draw(mobjChart, g, New Rectangle(0, 0, bmp.Width, bmp.Height))
                 End Using
-                If mobjFormat.Equals(ImageFormat.Gif) Then
-                    Using indexed As Bitmap = ToIndexed(bmp)
-                        indexed.Save(fileName, mobjFormat)
-                    End Using
-                Else
-                    bmp.Save(fileName, mobjFormat)
-                End If
+                ' Through a stream: Mono's GIF encoder would make the file readable by its owner only.
+                Using file As New System.IO.FileStream(fileName, System.IO.FileMode.Create)
+                    If mobjFormat.Equals(ImageFormat.Gif) Then
+                        Using indexed As Bitmap = ToIndexed(bmp)
+                            indexed.Save(file, mobjFormat)
+                        End Using
+                    Else
+                        bmp.Save(file, mobjFormat)
+                    End If
+                End Using
             End Using
         End Sub
 
