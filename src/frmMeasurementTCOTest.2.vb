@@ -5,12 +5,12 @@ Partial Friend Class frmMeasurementTCOTest
     Inherits System.Windows.Forms.Form
 
     'START TEST variables:
-    Private opening() As Boolean
+    Private opening(3) As Boolean
     ''' <summary>
     ''' Both arrays are indexed by USB number in SendUSB. They must be sized to cover that number
     ''' before the first send.
     ''' </summary>
-    Private openOK() As Integer         'handle value
+    Private openOK(3) As Integer         'handle value
 
     'define variables
     Private Start_Test_flag         As Boolean
@@ -22,7 +22,6 @@ Partial Friend Class frmMeasurementTCOTest
     Private Report_Flag             As Boolean
     Private just_triggered          As Boolean
     Private TestTriggerFlag         As Boolean
-    Private MeasurementSavedFlag    As Boolean
     Private SerialReceivedText      As String
 
     ' is used to find out what is the present position
@@ -34,7 +33,7 @@ Partial Friend Class frmMeasurementTCOTest
 
         ' Asks only when the measurement has not been saved. Answering No keeps the form open and
         ' touches nothing.
-        If Not MeasurementSavedFlag Then
+        If Not mflagReportSaved Then
             'ask for confirmation
             If MessageBox.Show("Are you sure about closing without saving first?", _
                                "MFM 3000 Software", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
@@ -135,7 +134,7 @@ Partial Friend Class frmMeasurementTCOTest
             WriteUSB4761DeviceToRegistry()
 
             ' Set only after every write above has returned.
-            MeasurementSavedFlag = True
+            mflagReportSaved = True
 
             MessageBox.Show("Saved!", _
                 "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -201,7 +200,7 @@ Partial Friend Class frmMeasurementTCOTest
 
             ' Freshly loaded data counts as saved, so closing right after loading asks for no
             ' confirmation.
-            MeasurementSavedFlag = True
+            mflagReportSaved = True
 
             Me.Cursor = Cursors.Default
 
@@ -264,6 +263,34 @@ Partial Friend Class frmMeasurementTCOTest
         FillEFMDataGrid()
         FillEPDataGrid()
 
+    End Sub
+
+    Private Sub FillMFMDataGrid()
+        UpdateMFMDataGrid()
+    End Sub
+
+    Private Sub FillEFMDataGrid()
+        UpdateEFMDataGrid()
+    End Sub
+
+    Private Sub FillEPDataGrid()
+        UpdateEPDataGrid()
+    End Sub
+
+    ''' <summary>
+    ''' One step of the EFM exchange: EFMCommTimer reads what the unit sent and sends or repeats
+    ''' the ELF count of the current position.
+    ''' </summary>
+    Private Sub ReceivingEFM()
+        EFMCommTimer()
+    End Sub
+
+    ''' <summary>
+    ''' One step of the EP exchange while an EP measurement waits for the unit's printout.
+    ''' ReadEFM200Message clears flagStartEP once the EP values are read.
+    ''' </summary>
+    Private Sub ReceivingEP()
+        If flagStartEP Then EPCommTimer()
     End Sub
 
     Private Sub tmrCommunication_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrCommunication.Tick

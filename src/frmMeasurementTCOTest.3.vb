@@ -17,7 +17,7 @@ Partial Friend Class frmMeasurementTCOTest
     ''' Indexed by module number. Zero means no open handle, and the timer and OpenUSBDevice both
     ''' test for it.
     ''' </summary>
-    Private gintUSBHandle() As Integer
+    Private gintUSBHandle(3) As Integer
     Private gflagUSBConfirmMsg() As Boolean
     Private gflagUSBERRMsg() As Boolean
     Private gflagUSBCANMsg() As Boolean

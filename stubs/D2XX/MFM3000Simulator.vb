@@ -54,7 +54,6 @@ Friend Class MFM3000Simulator
         Dim strKey As String
         Dim strValue As String
         Dim intPos As Integer
-        Dim flagStored As Boolean = False
 
         FTSerial = "MFM3000B" : InstrumentType = 3000 : SerialNo = 1234
         Standard = 1 : LowFreq = 5 : HighFreq = 400000 : Zoom = 0
@@ -85,7 +84,7 @@ Friend Class MFM3000Simulator
                         Case "MEASURESECONDS" : MeasureSeconds = Double.Parse(strValue, Inv)
                         Case "BADPACKET" : BadPacket = CInt(strValue)
                         Case "REFUSE" : Refuse = strValue
-                        Case "STORED" : AddStored(strValue) : flagStored = True
+                        Case "STORED" : AddStored(strValue)
                     End Select
                 End If
             Next
