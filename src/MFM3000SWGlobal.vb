@@ -671,6 +671,10 @@ Module MFM3000SWGlobal
         fontPage = New Drawing.Font("Arial", 12, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Pixel)
         brushText = New Drawing.SolidBrush(Color.Black)
 
+        ' Mono's printer Graphics draws text in points but shapes in the page unit Display (1/100
+        ' inch); in points scaled by 0.72 both are in 1/100 inch, the unit of the page layouts.
+        grphPage.PageUnit = Drawing.GraphicsUnit.Point
+        grphPage.Transform = New Drawing.Drawing2D.Matrix(0.72, 0, 0, 0.72, 0, 0)
 
         ' All header lines sit in a 600 pixel wide box starting at x 100. The header is centred at
         ' y 100, the description centred at 140, and the page number right-aligned at 150.
@@ -690,9 +694,9 @@ Module MFM3000SWGlobal
         Dim sizeText As New Drawing.SizeF
 
         sizeText = grphPage.MeasureString(strText, fontText)
-        ' The box is intRows lines high, using the font's line height on this Graphics. Text that
-        ' does not fit is clipped by DrawString.
-        rectText = New Drawing.RectangleF(sngXpos, sngYpos, sngWidth, fontText.GetHeight(grphPage) * intRows)
+        ' The box is intRows lines high, using the pixel font's line height, which is in the page
+        ' layout's unit (PrintPageHeader). Text that does not fit is clipped by DrawString.
+        rectText = New Drawing.RectangleF(sngXpos, sngYpos, sngWidth, fontText.GetHeight() * intRows)
         stringFormat = New Drawing.StringFormat
         stringFormat.Alignment = alignText
 

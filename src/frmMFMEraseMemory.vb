@@ -91,6 +91,8 @@ Friend Class frmMFMEraseMemory
 
             Me.Close()
             gfrmMFMEraseMemory = Nothing
+            ' The timer stays off: started again, the closed form would go on reading the port.
+            Exit Sub
 
         End If
 

@@ -704,8 +704,6 @@ Friend Class frmMeasurementMFM3000EN50366
                 Loop
             End If
 
-            myGraphics.Dispose()
-
         Catch ex As Exception
 
             'Log error

@@ -492,7 +492,6 @@ Friend Class frmMeasurementMFM3000ICNIRP
                 Loop
             End If
 
-            gr.Dispose()
         Catch Exp As Exception
             ErrorLogWrite(cstrProcname, Exp.Source & ": " & Exp.GetType().ToString & "/" & Exp.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & Exp.GetType().ToString & "/" & Exp.Message & "/" & cstrProcname, _

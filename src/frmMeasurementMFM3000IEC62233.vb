@@ -535,8 +535,6 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
 
             End If
 
-            Gr.Dispose()
-
         Catch ex As Exception
 
             ErrorLogWrite(strFunctionName, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message)

@@ -590,8 +590,6 @@ Private Sub PrintDocument(ByVal eventSender As System.Object, ByVal eventArgs As
                 If mintPosPrintoutNo - intPosCountStart <= 43 Then eventArgs.HasMorePages = False
             End If
 
-            grFX.Dispose()
-
         Catch ex As Exception
             ErrorLogWrite(strRoutineName, ex.Source & ": " & ex.GetType().ToString & "/" & ex.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & ex.GetType().ToString & "/" & ex.Message & "/" & strRoutineName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)

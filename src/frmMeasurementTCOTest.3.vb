@@ -257,6 +257,21 @@ Partial Friend Class frmMeasurementTCOTest
     Private Sub btnContinue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContinue.Click
         Call Me.btnContinueClick()
     End Sub
+    ''' <summary>
+    ''' Continue does during a sequence what the green turntable button does: Sub8_MeasurementPosition
+    ''' moves on to the next position. After Single Meas on the EFM tab it measures the selected
+    ''' position once instead; on the MFM tab it lets the MFM timers measure.
+    ''' </summary>
+    Private Sub btnContinueClick()
+        If flagStartEFM Then
+            flagStartEFM = False
+            mflagEFMStart = False
+            mflagEFMCountStart = False
+            mflagMoveCompleted = True
+        End If
+        If tabGrids.SelectedIndex = 0 Then blnContinue = True
+        Sub8_MeasurementPosition()
+    End Sub
     Private Sub btnSpectrum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSpectrum.Click
         ' Only the first tab opens the view. Each click creates a new form and replaces the
         ' reference in gfrmSpectrumGraph.
@@ -426,6 +441,48 @@ Partial Friend Class frmMeasurementTCOTest
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Reads a checked frame payload from meter intModuleNo. A :FETC:SPECT:COMP= reply holds its
+    ''' date and zero spectrum distance, then a block per band: standard; low; high; zoom; RMS; high
+    ''' value; its frequency; second value; its frequency; 295 bins of two hex digits. The first two
+    ''' blocks become bands 1 and 2 of position intCurrentMeas (the RMSValue row of that meter).
+    ''' </summary>
+    Private Sub ReadMFM2000Message(ByVal intModuleNo As Integer, ByVal intCurrentMeas As Integer, ByVal strMessage As String)
+        Dim strField() As String
+        Dim intBandNo As Integer
+        Dim intFirst As Integer
+        Dim intLoopFreq As Integer
+
+        Const PROC_NAME As String = "frmMeasurementTCOTest_ReadMFM2000Message"
+
+        Try
+            If InStr(strMessage, ":FETC:SPECT:COMP=") > 0 Then
+                strField = Split(Mid(strMessage, InStr(strMessage, gcstrEqual) + 1), gcstrSemikolon)
+                For intBandNo = 1 To 2
+                    intFirst = 2 + 10 * (intBandNo - 1)
+                    If UBound(strField) >= intFirst + 9 Then
+                        gclsCurrentMeasurement.BandStandardNo(intCurrentMeas, intBandNo) = CInt(strField(intFirst))
+                        gclsCurrentMeasurement.LowFreqLimit(intCurrentMeas, intBandNo) = CInt(strField(intFirst + 1))
+                        gclsCurrentMeasurement.HighFreqLimit(intCurrentMeas, intBandNo) = CInt(strField(intFirst + 2))
+                        gclsCurrentMeasurement.ZoomMode(intCurrentMeas, intBandNo) = CInt(strField(intFirst + 3))
+                        gclsCurrentMeasurement.RMSValue(intCurrentMeas, intBandNo) = CSng(strField(intFirst + 4).Replace(".", DecimalSeparator()))
+                        gclsCurrentMeasurement.HighValue(intCurrentMeas, intBandNo) = CSng(strField(intFirst + 5).Replace(".", DecimalSeparator()))
+                        gclsCurrentMeasurement.FreqHiValue(intCurrentMeas, intBandNo) = CSng(strField(intFirst + 6).Replace(".", DecimalSeparator()))
+                        gclsCurrentMeasurement.SecondValue(intCurrentMeas, intBandNo) = CSng(strField(intFirst + 7).Replace(".", DecimalSeparator()))
+                        gclsCurrentMeasurement.FreqSecondValue(intCurrentMeas, intBandNo) = CSng(strField(intFirst + 8).Replace(".", DecimalSeparator()))
+                        For intLoopFreq = 1 To 295
+                            gclsCurrentMeasurement.MeasValue(intCurrentMeas, intBandNo, intLoopFreq) = CInt("&H" & Mid(strField(intFirst + 9), 2 * intLoopFreq - 1, 2))
+                        Next intLoopFreq
+                    End If
+                Next intBandNo
+                FillMFMDataGrid()
+            End If
+        Catch Excep As Exception
+            ErrorLogWrite(PROC_NAME, Excep.Source & ": " & Excep.GetType.ToString & "/" & Excep.Message)
+            MessageBox.Show(gstrLge_UnexpectedError & ":" & Excep.GetType.ToString & "/" & Excep.Message & "/" & PROC_NAME, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
     Private Function OpenUSBDevice(ByVal intUSBNo As Integer, ByVal strSerialNumber As String, ByVal intBaudRate As Integer) As Boolean
         '***************************************************************************************
         'Description: Opens the selected USB device and sets parameters.                        *
@@ -589,6 +646,19 @@ Partial Friend Class frmMeasurementTCOTest
 
         gflagWaitForPrinterResponse = False
 
+    End Sub
+    ''' <summary>
+    ''' Readies the EFM unit for the sequence Start begins on the EFM tab (an ELF count per
+    ''' position) or the EP tab (one printout of EP values): opens its serial port and sets the
+    ''' flags that Continue (Sub8_MeasurementPosition), EFMCommTimer and EPCommTimer follow.
+    ''' </summary>
+    Private Sub UnitSequenceInitialised()
+        SerialCommOpen()
+        mbyteCodeElfFlag = 0
+        mflagMoveCompleted = False
+        mflagEFMStart = (tabGrids.SelectedIndex = 1)
+        mflagEFMCountStart = (tabGrids.SelectedIndex = 2)
+        flagStartEP = mflagEFMCountStart
     End Sub
     Private Sub btnPrintout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintout.Click
 

@@ -449,6 +449,13 @@ Partial Class frmMeasurementTCOTest
         Return flagCommandOk
     End Function
 
+    ''' <summary>
+    ''' Shows the EP values ReadEFM200Message has just read.
+    ''' </summary>
+    Private Sub ShowMeasurements()
+        UpdateEPDataGrid()
+    End Sub
+
     Private Sub dgridMFMResults_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgridMFMResults.ColumnHeaderMouseClick
         ' Whatever header is clicked, rows are sorted by column 0 in ascending order. CellClick
         ' derives position numbers from row indices, so those numbers depend on this row order.

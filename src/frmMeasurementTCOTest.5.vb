@@ -29,6 +29,10 @@ Partial Friend Class frmMeasurementTCOTest
     Dim blnTurnTableChangePosition As Boolean
     Dim blnTurnTableChangePosition2 As Boolean
     Dim intPosition As Integer
+    ''' <summary>
+    ''' Exchanges with each meter (index = meter number 1 to 3), counted by USBCountISL.
+    ''' </summary>
+    Private mintUSBCount(3) As Integer
 
 #End Region
 
@@ -623,6 +627,90 @@ Partial Friend Class frmMeasurementTCOTest
         Catch ex As Exception
             ErrorLogWrite(strSubName, ex.Source & ": " & ex.GetType().ToString() & "/" & ex.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & ex.GetType().ToString() & "/" & ex.Message & "/" & strSubName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens meter intUSBNo for a command and its reply (OpenUSBDevice) and gives SendUSB its handle.
+    ''' </summary>
+    Private Function USBDeviceSendRead(ByVal intUSBNo As Integer, ByVal strSerialNumber As String, ByVal intBaudRate As Integer) As Boolean
+        USBDeviceSendRead = OpenUSBDevice(intUSBNo, strSerialNumber, intBaudRate)
+        openOK(intUSBNo) = gintUSBHandle(intUSBNo)
+    End Function
+
+    Private Sub USBSendData(ByVal intUSBNo As Integer, ByVal strData As String)
+        SendUSB(intUSBNo, strData)
+    End Sub
+
+    ''' <summary>
+    ''' Counts one exchange with meter intUSBNo (a command sent or a reading saved).
+    ''' </summary>
+    Private Sub USBCountISL(ByVal intUSBNo As Integer)
+        mintUSBCount(intUSBNo) = mintUSBCount(intUSBNo) + 1
+    End Sub
+
+    ''' <summary>
+    ''' Shows the count of meter intUSBNo at position intPositionNo as the tip of the status line.
+    ''' </summary>
+    Private Sub USBCountDisplay(ByVal intUSBNo As Integer, ByVal intPositionNo As Integer)
+        ToolTip1.SetToolTip(lblStatus_3, "USB " & intUSBNo.ToString & ", position " & intPositionNo.ToString & ": " & mintUSBCount(intUSBNo).ToString)
+    End Sub
+
+    ''' <summary>
+    ''' The RMSValue row that meter intUSBNo measures at turntable position intPositionNo (1 to 19):
+    ''' meters 1, 2 and 3 measure the -300mm, Center and +300mm rows. Upside down, meters 1 and 3
+    ''' change rows and Fun_ConvertPositionToGridPosition reverses the angles.
+    ''' </summary>
+    Private Function USBDevisionSelection(ByVal intUSBNo As Integer, ByVal intPositionNo As Integer) As Integer
+        If gUSB4761Config.ScreenPosition = 1 Then
+            Return Fun_ConvertPositionToGridPosition(intUSBNo, intPositionNo)
+        Else
+            Return Fun_ConvertPositionToGridPosition(4 - intUSBNo, intPositionNo)
+        End If
+    End Function
+
+    ''' <summary>
+    ''' The position whose angle an upside down screen shows at position intPositionNo: in each row
+    ''' of 19 the first four stay and the rest run backwards, so 22,5° and 337,5° change places.
+    ''' </summary>
+    Private Function ReversePositionIndex(ByVal intPositionNo As Integer) As Integer
+        Return Fun_ConvertGridPosToSerialSendPos(intPositionNo)
+    End Function
+
+    ''' <summary>
+    ''' Writes the readings so far to TCO&lt;IDNo&gt;_MFM.csv and TCO&lt;IDNo&gt;_EFM.csv in the stored
+    ''' measurements path, one line per position: number, position texts, then B1 and B2 (nT) or
+    ''' ELF, its frequency and VLF (V/m, Hz); -1.0 marks no value.
+    ''' </summary>
+    Private Sub CSVWriteFiles()
+        Dim objStreamWriter As IO.StreamWriter = Nothing
+        Dim intPosNo As Integer
+        Dim strFileName As String
+
+        Const PROC_NAME As String = "frmMeasurementTCOTest_CSVWriteFiles"
+
+        Try
+            strFileName = gstructConfig.MeasStoragePath & "\TCO" & gclsCurrentMeasurement.IDNo.ToString
+            objStreamWriter = New IO.StreamWriter(strFileName & "_MFM.csv", False)
+            For intPosNo = 1 To gclsCurrentMeasurement.PositionsCount
+                objStreamWriter.WriteLine(intPosNo.ToString & ";" & gstrTCOPosition(intPosNo) & ";" & gstrTCOPosDegrees(intPosNo) & ";" & _
+                    gstrTCOPosDistance(intPosNo) & ";" & gstrTCOPosBackground(intPosNo) & ";" & _
+                    Format(gclsCurrentMeasurement.RMSValue(intPosNo, 1), "0.0") & ";" & Format(gclsCurrentMeasurement.RMSValue(intPosNo, 2), "0.0"))
+            Next intPosNo
+            objStreamWriter.Close()
+
+            objStreamWriter = New IO.StreamWriter(strFileName & "_EFM.csv", False)
+            For intPosNo = 1 To gclsCurrentMeasurement.EFMPositionsCount
+                objStreamWriter.WriteLine(intPosNo.ToString & ";" & gstrTCOEFMPosDegrees(intPosNo) & ";" & gstrTCOEFMPosDistance(intPosNo) & ";" & _
+                    gstrTCOEFMPosBackground(intPosNo) & ";" & Format(gclsCurrentMeasurement.EFMELFTotalValue(intPosNo), "0.0") & ";" & _
+                    Format(gclsCurrentMeasurement.FreqEFMELFValue(intPosNo), "0.0") & ";" & Format(gclsCurrentMeasurement.EFMVLFTotalValue(intPosNo), "0.0"))
+            Next intPosNo
+            objStreamWriter.Close()
+
+        Catch ex As Exception
+            ErrorLogWrite(PROC_NAME, ex.Source & ": " & ex.GetType().ToString() & "/" & ex.Message)
+        Finally
+            If Not objStreamWriter Is Nothing Then objStreamWriter.Close()
         End Try
     End Sub
 

@@ -659,6 +659,31 @@ Partial Friend Class frmMeasurementTCOTest
         End If
     End Sub
 
+    ''' <summary>
+    ''' Reads what the EFM unit has sent (SerialCommunicationTimer). After an ELF count code
+    ''' (mbyteCodeElfFlag 1) the reply holds position values; otherwise the unit prints EP values.
+    ''' </summary>
+    Private Sub Sub2_CheckEFMTimer()
+        bytSerialCommState = mbyteCodeElfFlag
+        SerialCommunicationTimer()
+    End Sub
+
+    ''' <summary>
+    ''' Sends the ELF count code to EFM unit strUnit, framed SOH ... EOT as the unit frames its
+    ''' replies; the unit measures and answers with the values of the position.
+    ''' </summary>
+    Private Sub Sub3_SendCodeElfCount(ByVal strUnit As String)
+        SendSerial(Chr(1) & strUnit & "ELF" & Chr(4))
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the EFM reading of the current position: shows it and writes the CSV files.
+    ''' </summary>
+    Private Sub Sub7_SaveMeasurement()
+        FillEFMDataGrid()
+        CSVWriteFiles()
+    End Sub
+
 #End Region
 
 

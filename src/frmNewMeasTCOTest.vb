@@ -181,6 +181,13 @@ Friend Class frmNewMeasTCOTest
     Private Sub tbxMeasObjectComment_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbxMeasObjectComment.TextChanged
         mboolMeasuredDataSaved = False
     End Sub
+    ''' <summary>
+    ''' The designer sets this label's text while the form is built; only a change after that marks
+    ''' the form unsaved, so an untouched form still closes without a prompt.
+    ''' </summary>
+    Private Sub lblMeasObjectComment_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblMeasObjectComment.TextChanged
+        If Me.Created Then mboolMeasuredDataSaved = False
+    End Sub
     Private Sub tbxMeasObjectElData_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbxMeasObjectElData.TextChanged
         mboolMeasuredDataSaved = False
     End Sub

@@ -205,7 +205,8 @@ Friend Class frmPositionGraph
                 TChart2.Axes.Left.Labels.Items.Add(10000, "10000%")
             End If
 
-            'Set the type of series
+            'Set the type of series, in place of the last one
+            TChart2.Series.Remove(mobjSerPositionLine)
             mobjSerPositionLine = New Styles.Line(TChart2.Chart)
             'Set the property of series
             mobjSerPositionLine.Color = Blue
@@ -310,7 +311,8 @@ Friend Class frmPositionGraph
                 TChart1.Axes.Left.Labels.Items.Add(10000, "10000%")
             End If
 
-            'Set the type of series
+            'Set the type of series, in place of the last one
+            TChart1.Series.Remove(mobjSerPositionBar)
             mobjSerPositionBar = New Styles.Bar(TChart1.Chart)
 
             'Clear series
@@ -429,6 +431,9 @@ Friend Class frmPositionGraph
         Try
             With gr
                 .Clear(System.Drawing.Color.White)
+                ' As in PrintPageHeader: text and shapes both in 1/100 inch on Mono's printer Graphics.
+                .PageUnit = System.Drawing.GraphicsUnit.Point
+                .Transform = New System.Drawing.Drawing2D.Matrix(0.72, 0, 0, 0.72, 0, 0)
 
                 tho = Me.Text
 
@@ -436,7 +441,7 @@ Friend Class frmPositionGraph
                 textSize = gr.MeasureString(tho, vLface)
 
                 'Set rectangle for printing text of string
-                RectF = New RectangleF(100, 100, textSize.Width, vLface.GetHeight(gr))
+                RectF = New RectangleF(100, 100, textSize.Width, vLface.GetHeight())
 
                 'Set format of string
                 strFormat = New StringFormat
@@ -450,9 +455,6 @@ Friend Class frmPositionGraph
 
                 'Insert image into document
                 gr.DrawImage(imgPicture, New Point(100, 200))
-
-                'Release GDI+ objects
-                gr.Dispose()
             End With
         Catch ex As Exception
             ErrorLogWrite(strFuncName, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message)

@@ -266,7 +266,8 @@ Friend Class frmSpectrumGraph
                 TChart1.Axes.Left.Labels.Items.Add(cdblMinPercent * 1000000, "10000%")
             End If
 
-            ' adding the new series for plotting data in the chart
+            ' adding the new series for plotting data in the chart, in place of the last one
+            TChart1.Series.Remove(Histogram1)
             Histogram1 = New Steema.TeeChart.Styles.Histogram(TChart1.Chart)
 
             ' setting the series color and visibility
@@ -383,13 +384,16 @@ Friend Class frmSpectrumGraph
 
         Try
             mgraphicsPrintPage.Clear(Color.White)
+            ' As in PrintPageHeader: text and shapes both in 1/100 inch on Mono's printer Graphics.
+            mgraphicsPrintPage.PageUnit = System.Drawing.GraphicsUnit.Point
+            mgraphicsPrintPage.Transform = New System.Drawing.Drawing2D.Matrix(0.72, 0, 0, 0.72, 0, 0)
             mstrText = Text
 
             ' Create rectangle for printing
             mszText = mgraphicsPrintPage.MeasureString(mstrText, mfontHeader)
             ' In the printer's default 1/100-inch page units this starts one inch from the left
             ' and top. The graph image is drawn one inch lower, at (100, 200).
-            Dim mrectForText As New RectangleF(100, 100, mszText.Width, mfontHeader.GetHeight(mgraphicsPrintPage))
+            Dim mrectForText As New RectangleF(100, 100, mszText.Width, mfontHeader.GetHeight())
 
             Dim mStringFormat As New StringFormat
             mStringFormat.Alignment = StringAlignment.Center
@@ -398,7 +402,6 @@ Friend Class frmSpectrumGraph
 
             mgraphicsPrintPage.DrawString(mstrHeader, mfontHeader, mSolidBrushText, mrectForText, mStringFormat)
             mgraphicsPrintPage.DrawImage(mimageForGraph, New Point(100, 200))
-            mgraphicsPrintPage.Dispose()
 
         Catch exp As Exception
             Dim mstrMsgBoxText As String

@@ -28,6 +28,10 @@ Friend Module Behind
         gstrMeasStandard(3) = "ICNIRP Public"
         gstrMeasStandard(4) = "ICNIRP Occupational"
         gstrMeasStandard(5) = "IEC62233"
+        gstrTCOStandard(1) = "TCO '99"
+        gstrTCOStandard(2) = "TCO '03"
+        gstrTCOStandard(3) = "TCO '05"
+        gstrTCOStandard(4) = "TCO '06"
         ConfigRead()
         If strDatabase <> "" Then AccessDatabaseInit()
         SetLanguage()

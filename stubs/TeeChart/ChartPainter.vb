@@ -87,6 +87,7 @@ Namespace Steema.TeeChart
                 pane.XAxis.Scale.MajorStep = bottom.MinAxisIncrement
                 pane.XAxis.Scale.MinorStep = bottom.MinAxisIncrement
             End If
+            If xIsDate Then AlignDateTics(pane.XAxis.Scale)
             For Each curve As CurveItem In pane.CurveList
                 Dim s As Styles.Bar = TryCast(curve.Tag, Styles.Bar)
                 If s IsNot Nothing AndAlso s.CustomBarWidth > 0 Then
@@ -158,6 +159,21 @@ Namespace Steema.TeeChart
             g.DrawString(text, font, New SolidBrush(title.Font.Color), area, fmt)
             Return size.Height
         End Function
+
+        ''' <summary>Date labels at whole multiples of their step (10:31:00, 10:31:30), not
+        ''' counted from the first value.</summary>
+        Private Shared Sub AlignDateTics(ByVal scale As Scale)
+            Dim unitDays As Double
+            Select Case scale.MajorUnit
+                Case DateUnit.Day : unitDays = 1
+                Case DateUnit.Hour : unitDays = 1 / 24.0
+                Case DateUnit.Minute : unitDays = 1 / 1440.0
+                Case DateUnit.Second : unitDays = 1 / 86400.0
+                Case Else : Return
+            End Select
+            Dim stepDays As Double = scale.MajorStep * unitDays
+            scale.BaseTic = Math.Ceiling(scale.Min / stepDays - 0.000001) * stepDays
+        End Sub
 
         Private Shared Function InRange(ByVal scale As Scale, ByVal value As Double) As Boolean
             Return value >= Math.Min(scale.Min, scale.Max) * (1 - 1.0E-9) AndAlso value <= Math.Max(scale.Min, scale.Max) * (1 + 1.0E-9)
