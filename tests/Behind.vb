@@ -86,7 +86,7 @@ Friend Module Behind
 
     Private Sub mtmrAnswer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmrAnswer.Tick
         If mqueAnswers.Count = 0 Then mtmrAnswer.Stop() : Exit Sub
-        For Each frmDialog As Form In Application.OpenForms.Cast(Of Form).ToArray()
+        For Each frmDialog As Form In Application.OpenForms.Cast(Of Form).Reverse().ToArray()
             If Not frmDialog.Modal OrElse Not frmDialog.Visible Then Continue For
             Dim strAnswer = mqueAnswers.Dequeue()
             Dim fldText = frmDialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -94,8 +94,9 @@ Friend Module Behind
                 Messages.Add(CStr(fldText.GetValue(frmDialog)))
                 Controls(frmDialog).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = strAnswer).PerformClick()
             Else
-                If strAnswer <> "" Then Controls(frmDialog).OfType(Of ComboBox).First().Text = strAnswer
-                CType(frmDialog.AcceptButton, Button).PerformClick()
+                If strAnswer <> "" Then Controls(frmDialog).OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strAnswer
+                ' Posted, so that a prompt the accept opens is answered by a later tick.
+                frmDialog.BeginInvoke(New MethodInvoker(AddressOf CType(frmDialog.AcceptButton, Button).PerformClick))
             End If
             Exit For
         Next

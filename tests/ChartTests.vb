@@ -132,14 +132,16 @@ Public Class ChartTests
 
     ''' <summary>Pixels of the bars' blue in the middle band of the picture, below the header and above the footer.</summary>
     Private Function BluePixels(ByVal strFile As String) As Integer
+        Dim intCount = 0
         Using bmpSaved As New Bitmap(strFile)
             For y = bmpSaved.Height * 35 \ 100 To bmpSaved.Height * 80 \ 100
                 For x = 0 To bmpSaved.Width - 1
                     Dim c = bmpSaved.GetPixel(x, y)
-                    If c.R < 50 AndAlso c.G < 50 AndAlso c.B > 200 Then BluePixels += 1
+                    If c.R < 50 AndAlso c.G < 50 AndAlso c.B > 200 Then intCount += 1
                 Next
             Next
         End Using
+        Return intCount
     End Function
 
     <Fact>

@@ -9,9 +9,16 @@ Imports BelreRio.PelsalixGlobal
 Public Class DeviceTests
     Implements IDisposable
 
+    Private mtmrUser As Timer
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        If mtmrUser IsNot Nothing Then mtmrUser.Dispose()
         gflagCommLogging = False
-        ' The device dialogs are top-level windows: close what a failed test left open.
+        ' The device dialogs are top-level windows: a fetch ends with its Close button, the rest
+        ' is disposed.
+        For Each frmFetch In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is frmMFMStorageFetch Or TypeOf f Is frmMFMSpectrumFetch).ToArray()
+            Child(Of Button)(frmFetch, "btnClose").PerformClick()
+        Next
         For Each frmOpen In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot gfrmMain).ToArray()
             frmOpen.Dispose()
         Next
@@ -47,6 +54,27 @@ Public Class DeviceTests
     Private Function Child(Of T As Control)(ByVal ctlParent As Control, ByVal strName As String) As T
         Return Controls(ctlParent).OfType(Of T).First(Function(c) c.Name = strName)
     End Function
+
+    ''' <summary>
+    ''' Answers the next file dialogs with these paths in turn, and their "create / overwrite?"
+    ''' prompts with OK. The accept button is clicked from the message loop, so the prompt it opens
+    ''' is answered by the next tick.
+    ''' </summary>
+    Private Sub PickFiles(ParamArray astrPaths() As String)
+        Dim queFiles As New Queue(Of String)(astrPaths)
+        mtmrUser = New Timer With {.Interval = 50}
+        AddHandler mtmrUser.Tick, Sub()
+                                      Dim frmTop = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible And f.Modal)
+                                      If frmTop Is Nothing Then Exit Sub
+                                      If frmTop.GetType().Name = "DialogForm" And queFiles.Count > 0 Then
+                                          Controls(frmTop).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = queFiles.Dequeue()
+                                          frmTop.BeginInvoke(New Action(AddressOf CType(frmTop.AcceptButton, Button).PerformClick))
+                                      ElseIf frmTop.GetType().Name = "MessageBoxForm" Then
+                                          Controls(frmTop).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                      End If
+                                  End Sub
+        mtmrUser.Start()
+    End Sub
 
     ''' <summary>J24: Import ▸ From Instrument until the fetch has ended; the .dat files it wrote.</summary>
     Private Function ImportFromInstrument() As String()
@@ -86,12 +114,11 @@ Public Class DeviceTests
     ''' <summary>Import ▸ Low Spectrum into the file; returns the status the dialog shows at the end.</summary>
     Private Function ImportLowSpectrum(ByVal strFile As String) As String
         If File.Exists(strFile) Then File.Delete(strFile)
-        Answer(strFile, "OK")
+        PickFiles(strFile)
         Click(gfrmMain.mnuFileImportLowSpectrum)
         Dim lblStatus = Child(Of Label)(gfrmMFMSpectrumFetch, "lblStatus")
-        WaitFor(Function() gflagFetchSpectrumDone Or lblStatus.Text.StartsWith("Instrument"), 30)
-        Threading.Thread.Sleep(300)
-        Application.DoEvents()
+        WaitFor(Function() gflagFetchSpectrumDone Or gclsMFMSpectrumFetch.StatusText.StartsWith("Instrument"), 30)
+        WaitFor(Function() lblStatus.Text = gclsMFMSpectrumFetch.StatusText, 3)
         Return lblStatus.Text
     End Function
 
@@ -181,7 +208,7 @@ Public Class DeviceTests
         Dim astrListed As String() = Nothing
         Dim tmrUser As New Timer With {.Interval = 100}
         AddHandler tmrUser.Tick, Sub()
-                                     Dim frmHandler = TryCast(Application.OpenForms.Cast(Of Form).Last(Function(f) f.Visible), frmMFMStorageHandler)
+                                     Dim frmHandler = TryCast(Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible And f.Modal), frmMFMStorageHandler)
                                      If frmHandler Is Nothing Then Exit Sub
                                      tmrUser.Stop()
                                      Dim lvwStorage = Child(Of ListView)(frmHandler, "lvwStorage")
@@ -192,7 +219,7 @@ Public Class DeviceTests
                                      Child(Of Button)(frmHandler, "btnCopy").PerformClick()
                                      Child(Of Button)(frmHandler, "btnClose").PerformClick()
                                  End Sub
-        Answer(strDat)
+        PickFiles(strDat)
         tmrUser.Start()
         Child(Of Button)(frmMeasurement, "btnFetch").PerformClick()
 
@@ -210,7 +237,7 @@ Public Class DeviceTests
         Dim strDat = ImportFromInstrument().Single()
         Dim strTxt = Path.Combine(Folder, "Stored.txt")
         If File.Exists(strTxt) Then File.Delete(strTxt)
-        Answer(strDat, strTxt, "OK")
+        PickFiles(strDat, strTxt)
         Click(gfrmMain.mnuFileExportStoredMeas)
         Dim astrLines = File.ReadAllLines(strTxt)
         Assert.Equal(2, astrLines.Length)
