@@ -41,6 +41,9 @@ Friend Class frmMFMEraseMemory
 
         Me.Cursor = Cursors.WaitCursor
         mblnStartProtocolDone = True
+        ' No reply is awaited yet: a flag left set by an earlier job, with the port closed since,
+        ' would hold the first send back for good.
+        gflagUSBSend = False
 
         If gflagDeviceLicence = False Then
             LicenceMessage()

@@ -270,6 +270,20 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub EraseAfterSpectrumImportAndClosedPortStillSendsAndCloses()
+        StartWithInstrument("", "Stored=20240115100000,1,120,50")
+        Assert.Equal("Done!", ImportLowSpectrum(Path.Combine(Folder, "Low.txt")))
+        Child(Of Button)(gfrmMFMSpectrumFetch, "btnClose").PerformClick()
+        ' As OK of the device form does.
+        CloseUSBDevice()
+        Answer("Yes")
+        Click(gfrmMain.mnuFileConfigEraseUSBDevice)
+        WaitFor(Function() gfrmMFMEraseMemory Is Nothing, 5)
+        Assert.Null(gfrmMFMEraseMemory)
+        Assert.Empty(MFM3000Simulator.Stored)
+    End Sub
+
+    <Fact>
     Public Sub J21_CommLogGetsSendAndReceiveLinesWhileLoggingIsOn()
         StartWithInstrument("")
         Dim strLog = Path.Combine(Application.StartupPath, "Comm.log")
