@@ -1085,14 +1085,16 @@ Module PelsalixGlobal
         Dim intPositionsCount As Integer
         Dim intCount As Integer
         Dim intSpectrumCount As Integer = 1
+        Dim strName As String
         Dim objBinaryReader As BinaryReader = Nothing
 
         Try
             If File.Exists(strFileName) Then
                 ' The position count is taken from the text between the first and the last
-                ' underscore of the full path, so this relies on the name layout built in
+                ' underscore of the file name, so this relies on the name layout built in
                 ' StoredMeasurementFileWrite. For example, "<stamp>_12_345.dat" yields 12.
-                intPositionsCount = CInt(Mid(strFileName, InStr(strFileName, "_") + 1, (InStrRev(strFileName, "_") - InStr(strFileName, "_") - 1)))
+                strName = Path.GetFileName(strFileName)
+                intPositionsCount = CInt(Mid(strName, InStr(strName, "_") + 1, (InStrRev(strName, "_") - InStr(strName, "_") - 1)))
 
                 objBinaryReader = New BinaryReader(File.Open(strFileName, FileMode.Open))
                 ' PositionsCount is set before any record is read. A file that ends early or is

@@ -9,11 +9,9 @@ Imports BelreRio.PelsalixGlobal
 Public Class DeviceTests
     Implements IDisposable
 
-    Private mtmrUser As Timer
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        If mtmrUser IsNot Nothing Then mtmrUser.Dispose()
         gflagCommLogging = False
+        gflagDeviceLicence = False
         ' The device dialogs are top-level windows: a fetch ends with its Close button, the rest
         ' is disposed.
         For Each frmFetch In Application.OpenForms.Cast(Of Form).Where(Function(f) TypeOf f Is frmMFMStorageFetch Or TypeOf f Is frmMFMSpectrumFetch).ToArray()
@@ -31,7 +29,9 @@ Public Class DeviceTests
     ''' </summary>
     Private Sub StartWithInstrument(ByVal strDatabase As String, ParamArray astrSettings() As String)
         StartProgram(strDatabase)
-        Dim strSettings = Path.Combine(Folder, "MFMSimulator.txt")
+        ' A folder of this run's own: its .dat files are counted.
+        gstructConfig.MeasStoragePath = Directory.CreateDirectory(Path.Combine(Folder, "Device" & Process.GetCurrentProcess().Id)).FullName
+        Dim strSettings = Path.Combine(gstructConfig.MeasStoragePath, "MFMSimulator.txt")
         File.WriteAllLines(strSettings, {"MeasureSeconds=0"}.Concat(astrSettings).ToArray())
         MFM3000Simulator.LoadSettings(strSettings)
         gintCurrentDeviceNo = 0
@@ -55,37 +55,16 @@ Public Class DeviceTests
         Return Controls(ctlParent).OfType(Of T).First(Function(c) c.Name = strName)
     End Function
 
-    ''' <summary>
-    ''' Answers the next file dialogs with these paths in turn, and their "create / overwrite?"
-    ''' prompts with OK. The accept button is clicked from the message loop, so the prompt it opens
-    ''' is answered by the next tick.
-    ''' </summary>
-    Private Sub PickFiles(ParamArray astrPaths() As String)
-        Dim queFiles As New Queue(Of String)(astrPaths)
-        mtmrUser = New Timer With {.Interval = 50}
-        AddHandler mtmrUser.Tick, Sub()
-                                      Dim frmTop = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible And f.Modal)
-                                      If frmTop Is Nothing Then Exit Sub
-                                      If frmTop.GetType().Name = "DialogForm" And queFiles.Count > 0 Then
-                                          Controls(frmTop).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = queFiles.Dequeue()
-                                          frmTop.BeginInvoke(New Action(AddressOf CType(frmTop.AcceptButton, Button).PerformClick))
-                                      ElseIf frmTop.GetType().Name = "MessageBoxForm" Then
-                                          Controls(frmTop).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                      End If
-                                  End Sub
-        mtmrUser.Start()
-    End Sub
-
     ''' <summary>J24: Import ▸ From Instrument until the fetch has ended; the .dat files it wrote.</summary>
     Private Function ImportFromInstrument() As String()
-        For Each strOld In Directory.GetFiles(Folder, "*.dat")
+        For Each strOld In Directory.GetFiles(gstructConfig.MeasStoragePath, "*.dat")
             File.Delete(strOld)
         Next
         Click(gfrmMain.mnuFileImportFromInstrument)
         WaitFor(Function() Not gclsMFMStorageFetch.InProgress, 10)
         Dim lblStatus = Child(Of Label)(gfrmMFMStorageFetch, "lblStatus")
         WaitFor(Function() lblStatus.Text = gclsMFMStorageFetch.StatusText, 3)
-        Return Directory.GetFiles(Folder, "*.dat")
+        Return Directory.GetFiles(gstructConfig.MeasStoragePath, "*.dat")
     End Function
 
     ''' <summary>A Normal measurement with one unmeasured position, opened as the search form opens it.</summary>
@@ -111,10 +90,18 @@ Public Class DeviceTests
         Return gfrmMeasurementMFM3000Normal
     End Function
 
+    ''' <summary>Configuration ▸ Erase MFM 3000 Memory, Yes; the dialog has to close itself.</summary>
+    Private Sub EraseMemory()
+        Answer("Yes")
+        Click(gfrmMain.mnuFileConfigEraseUSBDevice)
+        WaitFor(Function() Not Application.OpenForms.OfType(Of frmMFMEraseMemory).Any(), 5)
+        Assert.Empty(Application.OpenForms.OfType(Of frmMFMEraseMemory))
+    End Sub
+
     ''' <summary>Import ▸ Low Spectrum into the file; returns the status the dialog shows at the end.</summary>
     Private Function ImportLowSpectrum(ByVal strFile As String) As String
         If File.Exists(strFile) Then File.Delete(strFile)
-        PickFiles(strFile)
+        Answer(strFile, "OK")
         Click(gfrmMain.mnuFileImportLowSpectrum)
         Dim lblStatus = Child(Of Label)(gfrmMFMSpectrumFetch, "lblStatus")
         WaitFor(Function() gflagFetchSpectrumDone Or gclsMFMSpectrumFetch.StatusText.StartsWith("Instrument"), 30)
@@ -219,7 +206,7 @@ Public Class DeviceTests
                                      Child(Of Button)(frmHandler, "btnCopy").PerformClick()
                                      Child(Of Button)(frmHandler, "btnClose").PerformClick()
                                  End Sub
-        PickFiles(strDat)
+        Answer(strDat)
         tmrUser.Start()
         Child(Of Button)(frmMeasurement, "btnFetch").PerformClick()
 
@@ -235,9 +222,9 @@ Public Class DeviceTests
     Public Sub J23_ExportStoredMeasurementWritesTextOfItsSpectra()
         StartWithInstrument("", "Stored=20240115100000,1,120,50", "Stored=20240115110000,2,35.5,60")
         Dim strDat = ImportFromInstrument().Single()
-        Dim strTxt = Path.Combine(Folder, "Stored.txt")
+        Dim strTxt = Path.Combine(gstructConfig.MeasStoragePath, "Stored.txt")
         If File.Exists(strTxt) Then File.Delete(strTxt)
-        PickFiles(strDat, strTxt)
+        Answer(strDat, strTxt, "OK")
         Click(gfrmMain.mnuFileExportStoredMeas)
         Dim astrLines = File.ReadAllLines(strTxt)
         Assert.Equal(2, astrLines.Length)
@@ -246,9 +233,22 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub StoredFileInAFolderWithUnderscoreIsExported()
+        StartWithInstrument("", "Stored=20240115100000,1,120,50")
+        ' As Configuration ▸ Stored Measurements Path leaves it.
+        gstructConfig.MeasStoragePath = Directory.CreateDirectory(Path.Combine(gstructConfig.MeasStoragePath, "Meas_Store")).FullName
+        Dim strDat = ImportFromInstrument().Single()
+        Dim strTxt = Path.Combine(gstructConfig.MeasStoragePath, "Stored.txt")
+        If File.Exists(strTxt) Then File.Delete(strTxt)
+        Answer(strDat, strTxt, "OK")
+        Click(gfrmMain.mnuFileExportStoredMeas)
+        Assert.StartsWith("2024-01-15 10:00:00;1;", File.ReadAllLines(strTxt).Single())
+    End Sub
+
+    <Fact>
     Public Sub J25_LowSpectrumImportWritesFrequencyValueLines()
         StartWithInstrument("", "RMS=100", "Frequency=50")
-        Dim strFile = Path.Combine(Folder, "Low.txt")
+        Dim strFile = Path.Combine(gstructConfig.MeasStoragePath, "Low.txt")
         Assert.Equal("Done!", ImportLowSpectrum(strFile))
         Dim astrLines = File.ReadAllLines(strFile)
         Assert.Equal(2400, astrLines.Length)
@@ -262,24 +262,18 @@ Public Class DeviceTests
     Public Sub J20_EraseClosesOnAcknowledgeWithMemoryEmpty()
         StartWithInstrument("", "Stored=20240115100000,1,120,50")
         Assert.NotEmpty(MFM3000Simulator.Stored)
-        Answer("Yes")
-        Click(gfrmMain.mnuFileConfigEraseUSBDevice)
-        WaitFor(Function() gfrmMFMEraseMemory Is Nothing, 5)
-        Assert.Null(gfrmMFMEraseMemory)
+        EraseMemory()
         Assert.Empty(MFM3000Simulator.Stored)
     End Sub
 
     <Fact>
     Public Sub EraseAfterSpectrumImportAndClosedPortStillSendsAndCloses()
         StartWithInstrument("", "Stored=20240115100000,1,120,50")
-        Assert.Equal("Done!", ImportLowSpectrum(Path.Combine(Folder, "Low.txt")))
+        Assert.Equal("Done!", ImportLowSpectrum(Path.Combine(gstructConfig.MeasStoragePath, "Low.txt")))
         Child(Of Button)(gfrmMFMSpectrumFetch, "btnClose").PerformClick()
         ' As OK of the device form does.
         CloseUSBDevice()
-        Answer("Yes")
-        Click(gfrmMain.mnuFileConfigEraseUSBDevice)
-        WaitFor(Function() gfrmMFMEraseMemory Is Nothing, 5)
-        Assert.Null(gfrmMFMEraseMemory)
+        EraseMemory()
         Assert.Empty(MFM3000Simulator.Stored)
     End Sub
 
@@ -290,9 +284,7 @@ Public Class DeviceTests
         If File.Exists(strLog) Then File.Delete(strLog)
         Click(gfrmMain.mnuCommLogging)
         Assert.True(gfrmMain.mnuCommLogging.Checked)
-        Answer("Yes")
-        Click(gfrmMain.mnuFileConfigEraseUSBDevice)
-        WaitFor(Function() gfrmMFMEraseMemory Is Nothing, 5)
+        EraseMemory()
         Dim astrLines = File.ReadAllLines(strLog)
         Assert.Contains(astrLines, Function(l) l.EndsWith(", Send: " & Chr(2) & ":SYST:ERASE;114" & Chr(3)))
         Assert.Contains(astrLines, Function(l) l.EndsWith(", Receive: " & Chr(6)))
@@ -300,9 +292,7 @@ Public Class DeviceTests
         ' Off again: no more traffic is logged.
         Click(gfrmMain.mnuCommLogging)
         Assert.False(gfrmMain.mnuCommLogging.Checked)
-        Answer("Yes")
-        Click(gfrmMain.mnuFileConfigEraseUSBDevice)
-        WaitFor(Function() gfrmMFMEraseMemory Is Nothing, 5)
+        EraseMemory()
         Dim fnTraffic As Func(Of String, Boolean) = Function(l) l.Contains(", Send: ") Or l.Contains(", Receive: ")
         Assert.Equal(astrLines.Count(fnTraffic), File.ReadAllLines(strLog).Count(fnTraffic))
     End Sub
@@ -345,7 +335,7 @@ Public Class DeviceTests
     <Fact>
     Public Sub RefusedSpectrumCommandIsReportedAsNotAccepted()
         StartWithInstrument("", "Refuse=:FETC:SPECT:LOW?;")
-        Dim strFile = Path.Combine(Folder, "Refused.txt")
+        Dim strFile = Path.Combine(gstructConfig.MeasStoragePath, "Refused.txt")
         Assert.Equal("Instrument is not accepting the command!", ImportLowSpectrum(strFile))
         Assert.False(File.Exists(strFile))
     End Sub
@@ -356,7 +346,7 @@ Public Class DeviceTests
         gflagCommLogging = True
         Dim strLog = Path.Combine(Application.StartupPath, "Comm.log")
         If File.Exists(strLog) Then File.Delete(strLog)
-        Dim strFile = Path.Combine(Folder, "LowBad.txt")
+        Dim strFile = Path.Combine(gstructConfig.MeasStoragePath, "LowBad.txt")
         Assert.Equal("Done!", ImportLowSpectrum(strFile))
         Assert.Single(File.ReadAllLines(strLog), Function(l) l.EndsWith(", Send: " & Chr(21)))
         Assert.Equal(2400, File.ReadAllLines(strFile).Length)
