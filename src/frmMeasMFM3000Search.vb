@@ -71,11 +71,11 @@ Friend Class frmMeasMFM3000Search
             Me.cbxApplicant.SelectedIndex = 0
 
             'Initialization of the date pickers
-            Me.FromDateTimePicker.Text = DateAdd(DateInterval.Month, -1D, (Now)).ToString
+            Me.FromDateTimePicker.Value = DateAdd(DateInterval.Month, -1D, (Now))
             ' The pickers show short dates, so their Text carries no time and CDate at 406/407
             ' yields midnight. Setting To Date to tomorrow keeps all of today's measurements
             ' inside the <= bound.
-            Me.ToDateTimePicker.Text = DateAdd(DateInterval.Day, 1D, (Now)).ToString
+            Me.ToDateTimePicker.Value = DateAdd(DateInterval.Day, 1D, (Now))
             'Initialization of Measurement object brand combo box
             Me.cbxMeasObjectBrand.Items.Clear()
             Me.cbxMeasObjectBrand.Items.Add("All brands")
