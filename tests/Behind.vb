@@ -58,7 +58,36 @@ Friend Module Behind
             gfrmMain.Dispose()
         End If
         gfrmMain = Nothing
+        ' The forms went with the main window; the globals that name them must not outlive it.
+        gfrmNewMeasMFM3000Normal = Nothing : gfrmNewMeasMFM3000EN50366 = Nothing
+        gfrmNewMeasMFM3000ICNIRP = Nothing : gfrmNewMeasMFM3000IEC62233 = Nothing
+        gfrmMeasurementMFM3000Normal = Nothing : gfrmMeasurementMFM3000EN50366 = Nothing
+        gfrmMeasurementMFM3000ICNIRP = Nothing : gfrmMeasurementMFM3000IEC62233 = Nothing
+        gfrmMeasMFM3000Search = Nothing : gfrmApplicant = Nothing : gfrmInfo = Nothing
+        mqueAnswers.Clear()
+        Messages.Clear()
     End Sub
+
+    ''' <summary>Opens the stored measurement in the form of its standard as the search form does.</summary>
+    Friend Function OpenMeasurement() As Form
+        Dim lngIDNo = gclsCurrentMeasurement.IDNo
+        Dim intStandardNo = gclsCurrentMeasurement.MeasStandardNo
+        gclsCurrentMeasurement = New clsMeasurement
+        gclsCurrentMeasurement.IDNo = lngIDNo
+        gclsCurrentMeasurement.MeasStandardNo = intStandardNo
+        Dim frmMeasurement As Form
+        Select Case intStandardNo
+            Case 1 : gfrmMeasurementMFM3000Normal = New frmMeasurementMFM3000Normal : frmMeasurement = gfrmMeasurementMFM3000Normal
+            Case 2 : gfrmMeasurementMFM3000EN50366 = New frmMeasurementMFM3000EN50366 : frmMeasurement = gfrmMeasurementMFM3000EN50366
+            Case 3, 4 : gfrmMeasurementMFM3000ICNIRP = New frmMeasurementMFM3000ICNIRP : frmMeasurement = gfrmMeasurementMFM3000ICNIRP
+            Case Else : gfrmMeasurementMFM3000IEC62233 = New frmMeasurementMFM3000IEC62233 : frmMeasurement = gfrmMeasurementMFM3000IEC62233
+        End Select
+        frmMeasurement.MdiParent = gfrmMain
+        frmMeasurement.Show()
+        frmMeasurement.Activate()
+        Application.DoEvents()
+        Return frmMeasurement
+    End Function
 
     ''' <summary>Clicks a menu entry as the user does.</summary>
     Friend Sub Click(ByVal mnuItem As MenuItem)

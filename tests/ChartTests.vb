@@ -59,26 +59,6 @@ Public Class ChartTests
         MFMAccess.PositionWrite()
     End Sub
 
-    ''' <summary>Opens the stored measurement in the form of its standard as the search form does.</summary>
-    Private Function OpenMeasurement() As Form
-        Dim lngIDNo = gclsCurrentMeasurement.IDNo
-        Dim intStandardNo = gclsCurrentMeasurement.MeasStandardNo
-        gclsCurrentMeasurement = New clsMeasurement
-        gclsCurrentMeasurement.IDNo = lngIDNo
-        gclsCurrentMeasurement.MeasStandardNo = intStandardNo
-        Dim frmMeasurement As Form
-        If intStandardNo = 1 Then
-            gfrmMeasurementMFM3000Normal = New frmMeasurementMFM3000Normal : frmMeasurement = gfrmMeasurementMFM3000Normal
-        Else
-            gfrmMeasurementMFM3000EN50366 = New frmMeasurementMFM3000EN50366 : frmMeasurement = gfrmMeasurementMFM3000EN50366
-        End If
-        frmMeasurement.MdiParent = gfrmMain
-        frmMeasurement.Show()
-        frmMeasurement.Activate()
-        Application.DoEvents()
-        Return frmMeasurement
-    End Function
-
     ''' <summary>Clicks the position's row in the positions grid as the mouse does.</summary>
     Private Sub ClickPosition(ByVal frmMeasurement As Form, ByVal intPos As Integer)
         Dim dgrid = Controls(frmMeasurement).OfType(Of DataGridView).First(Function(d) d.Name = "dgridPositions")

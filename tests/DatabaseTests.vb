@@ -9,15 +9,6 @@ Imports BelreRio.MFMAccess
 Public Class DatabaseTests
     Implements IDisposable
 
-    ''' <summary>The forms an earlier test left open went with its main window.</summary>
-    Public Sub New()
-        gfrmNewMeasMFM3000Normal = Nothing : gfrmNewMeasMFM3000EN50366 = Nothing
-        gfrmNewMeasMFM3000ICNIRP = Nothing : gfrmNewMeasMFM3000IEC62233 = Nothing
-        gfrmMeasurementMFM3000Normal = Nothing : gfrmMeasurementMFM3000EN50366 = Nothing
-        gfrmMeasurementMFM3000ICNIRP = Nothing : gfrmMeasurementMFM3000IEC62233 = Nothing
-        gfrmMeasMFM3000Search = Nothing : gfrmApplicant = Nothing
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         StopProgram()
     End Sub

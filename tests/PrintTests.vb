@@ -19,7 +19,7 @@ Public Class PrintTests
     ''' Stores a measurement of the standard with the given number of positions through the program's
     ''' own writes (position 2 without description) and opens it as the search form does.
     ''' </summary>
-    Private Function OpenMeasurement(ByVal intStandardNo As Integer, ByVal intPositions As Integer) As Form
+    Private Function StoreAndOpen(ByVal intStandardNo As Integer, ByVal intPositions As Integer) As Form
         StartProgram(NewDatabase("Print" & intStandardNo))
         gclsApplicant.CompanyName(0) = "Acme AB"
         MFMAccess.ApplicantWrite(0)
@@ -56,22 +56,7 @@ Public Class PrintTests
         MFMAccess.MeasValueWrite(1)
         MFMAccess.PositionWrite()
 
-        Dim lngIDNo = gclsCurrentMeasurement.IDNo
-        gclsCurrentMeasurement = New clsMeasurement
-        gclsCurrentMeasurement.IDNo = lngIDNo
-        gclsCurrentMeasurement.MeasStandardNo = intStandardNo
-        Dim frmMeasurement As Form
-        Select Case intStandardNo
-            Case 1 : gfrmMeasurementMFM3000Normal = New frmMeasurementMFM3000Normal : frmMeasurement = gfrmMeasurementMFM3000Normal
-            Case 2 : gfrmMeasurementMFM3000EN50366 = New frmMeasurementMFM3000EN50366 : frmMeasurement = gfrmMeasurementMFM3000EN50366
-            Case 3, 4 : gfrmMeasurementMFM3000ICNIRP = New frmMeasurementMFM3000ICNIRP : frmMeasurement = gfrmMeasurementMFM3000ICNIRP
-            Case Else : gfrmMeasurementMFM3000IEC62233 = New frmMeasurementMFM3000IEC62233 : frmMeasurement = gfrmMeasurementMFM3000IEC62233
-        End Select
-        frmMeasurement.MdiParent = gfrmMain
-        frmMeasurement.Show()
-        frmMeasurement.Activate()
-        Application.DoEvents()
-        Return frmMeasurement
+        Return Behind.OpenMeasurement()
     End Function
 
     Private Sub Press(ByVal frmForm As Form, ByVal strButton As String)
@@ -118,7 +103,7 @@ Public Class PrintTests
 
     ''' <summary>The first page of a measurement printout: the fields of the form and the positions.</summary>
     Private Function FirstPage(ByVal intStandardNo As Integer) As String
-        Dim strPdf = Printout(OpenMeasurement(intStandardNo, 3))
+        Dim strPdf = Printout(StoreAndOpen(intStandardNo, 3))
         Dim astrPages = Pages(strPdf)
         Assert.Single(astrPages)
         Assert.Contains("595 x 841", PageSize(strPdf))
@@ -159,7 +144,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub LongPositionListGoesOnFurtherPages()
-        Dim astrPages = Pages(Printout(OpenMeasurement(1, 80)))
+        Dim astrPages = Pages(Printout(StoreAndOpen(1, 80)))
         Assert.Equal(3, astrPages.Length)
         Assert.Contains("Spot 23", astrPages(0))
         Assert.DoesNotContain("Spot 24", astrPages(0))
@@ -173,7 +158,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub SpectrumPrintoutIsChartOnLandscapePage()
-        Press(OpenMeasurement(1, 3), "btnSpectrum")
+        Press(StoreAndOpen(1, 3), "btnSpectrum")
         Dim strPdf = Printout(gfrmSpectrumGraph)
         Assert.Equal({"Spectrum for measurement Hair dryer HD-1 according to Normal"}, Pages(strPdf).Select(Function(p) p.Trim()))
         Assert.Contains("841 x 595", PageSize(strPdf))
@@ -182,7 +167,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PositionGraphPrintoutIsChartOnLandscapePage()
-        Press(OpenMeasurement(1, 3), "btnGraph")
+        Press(StoreAndOpen(1, 3), "btnGraph")
         Dim strPdf = Printout(gfrmPositionGraph)
         Assert.Equal({"RMS values for positions in measurement Hair dryer HD-1 according to Normal"}, Pages(strPdf).Select(Function(p) p.Trim()))
         Assert.Contains("841 x 595", PageSize(strPdf))

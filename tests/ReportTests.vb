@@ -97,27 +97,6 @@ Public Class ReportTests
         MFMAccess.PositionWrite()
     End Sub
 
-    ''' <summary>Opens the stored measurement in the form of its standard as the search form does.</summary>
-    Private Function OpenMeasurement() As Form
-        Dim lngIDNo = gclsCurrentMeasurement.IDNo
-        Dim intStandardNo = gclsCurrentMeasurement.MeasStandardNo
-        gclsCurrentMeasurement = New clsMeasurement
-        gclsCurrentMeasurement.IDNo = lngIDNo
-        gclsCurrentMeasurement.MeasStandardNo = intStandardNo
-        Dim frmMeasurement As Form
-        Select Case intStandardNo
-            Case 1 : gfrmMeasurementMFM3000Normal = New frmMeasurementMFM3000Normal : frmMeasurement = gfrmMeasurementMFM3000Normal
-            Case 2 : gfrmMeasurementMFM3000EN50366 = New frmMeasurementMFM3000EN50366 : frmMeasurement = gfrmMeasurementMFM3000EN50366
-            Case 3, 4 : gfrmMeasurementMFM3000ICNIRP = New frmMeasurementMFM3000ICNIRP : frmMeasurement = gfrmMeasurementMFM3000ICNIRP
-            Case Else : gfrmMeasurementMFM3000IEC62233 = New frmMeasurementMFM3000IEC62233 : frmMeasurement = gfrmMeasurementMFM3000IEC62233
-        End Select
-        frmMeasurement.MdiParent = gfrmMain
-        frmMeasurement.Show()
-        frmMeasurement.Activate()
-        Application.DoEvents()
-        Return frmMeasurement
-    End Function
-
     ''' <summary>Report button, the template and report chosen in the "..." dialogs, Create Report.</summary>
     Private Function CreateReport(ByVal frmMeasurement As Form, ByVal strTemplate As String) As String
         Dim strReport = Path.Combine(Folder, "Report" & strTemplate)
