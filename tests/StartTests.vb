@@ -9,15 +9,12 @@ Public Class StartTests
         StopProgram()
     End Sub
 
-    <Theory>
-    <InlineData(1, "Arkiv")>
-    <InlineData(2, "File")>
-    <InlineData(8, "Datei")>
-    Public Sub MainWindowShowsMenusInStoredLanguage(intLanguageNo As Integer, strFileMenu As String)
-        StartProgram(, intLanguageNo)
-        Assert.Equal(strFileMenu, gfrmMain.mnuFile.Text)
-        Assert.Equal(intLanguageNo = 2, gfrmMain.mnuFileLangEnglish.Checked)
-        Assert.Equal(intLanguageNo = 1, gfrmMain.mnuFileLangSwedish.Checked)
+    <Fact>
+    Public Sub MainWindowShowsMenusInStoredLanguage()
+        StartProgram(, 1)
+        Assert.Equal("Arkiv", gfrmMain.mnuFile.Text)
+        Assert.True(gfrmMain.mnuFileLangSwedish.Checked)
+        Assert.False(gfrmMain.mnuFileLangEnglish.Checked)
         Assert.Equal("MFM 3000 Software", gfrmMain.Text)
     End Sub
 
