@@ -68,26 +68,23 @@ Friend Module Behind
         Messages.Clear()
     End Sub
 
-    ''' <summary>Opens the stored measurement in the form of its standard as the search form does.</summary>
+    ''' <summary>Opens the stored measurement as the user does: File ▸ Open, Search from 2000 on, a click on its row.</summary>
     Friend Function OpenMeasurement() As Form
-        Dim lngIDNo = gclsCurrentMeasurement.IDNo
-        Dim intStandardNo = gclsCurrentMeasurement.MeasStandardNo
-        gclsCurrentMeasurement = New clsMeasurement
-        gclsCurrentMeasurement.IDNo = lngIDNo
-        gclsCurrentMeasurement.MeasStandardNo = intStandardNo
-        Dim frmMeasurement As Form
-        Select Case intStandardNo
-            Case 1 : gfrmMeasurementMFM3000Normal = New frmMeasurementMFM3000Normal : frmMeasurement = gfrmMeasurementMFM3000Normal
-            Case 2 : gfrmMeasurementMFM3000EN50366 = New frmMeasurementMFM3000EN50366 : frmMeasurement = gfrmMeasurementMFM3000EN50366
-            Case 3, 4 : gfrmMeasurementMFM3000ICNIRP = New frmMeasurementMFM3000ICNIRP : frmMeasurement = gfrmMeasurementMFM3000ICNIRP
-            Case Else : gfrmMeasurementMFM3000IEC62233 = New frmMeasurementMFM3000IEC62233 : frmMeasurement = gfrmMeasurementMFM3000IEC62233
-        End Select
-        frmMeasurement.MdiParent = gfrmMain
-        frmMeasurement.Show()
-        frmMeasurement.Activate()
-        Application.DoEvents()
-        Return frmMeasurement
+        Dim strIDNo = gclsCurrentMeasurement.IDNo.ToString
+        Click(gfrmMain.mnuFileOpen)
+        gfrmMeasMFM3000Search.FromDateTimePicker.Value = New Date(2000, 1, 1)
+        gfrmMeasMFM3000Search.btnSearch.PerformClick()
+        Dim dgrid = gfrmMeasMFM3000Search.dgridMeasurement
+        ClickCell(dgrid, dgrid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Trim() = strIDNo).Index)
+        Return gfrmMain.ActiveMdiChild
     End Function
+
+    ''' <summary>Clicks a cell of a grid as the user does.</summary>
+    Friend Sub ClickCell(ByVal dgrid As DataGridView, ByVal intRow As Integer, Optional ByVal intColumn As Integer = 0)
+        dgrid.CurrentCell = dgrid.Rows(intRow).Cells(intColumn)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgrid, {New DataGridViewCellEventArgs(intColumn, intRow)})
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>Clicks a menu entry as the user does.</summary>
     Friend Sub Click(ByVal mnuItem As MenuItem)

@@ -76,13 +76,6 @@ Public Class DatabaseTests
         Return dgrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(intColumn).Value)).ToArray()
     End Function
 
-    ''' <summary>Clicks a cell of a grid as the user does.</summary>
-    Private Sub ClickCell(ByVal dgrid As DataGridView, ByVal intRow As Integer, Optional ByVal intColumn As Integer = 0)
-        dgrid.CurrentCell = dgrid.Rows(intRow).Cells(intColumn)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgrid, {New DataGridViewCellEventArgs(intColumn, intRow)})
-        Application.DoEvents()
-    End Sub
-
     Private Sub Search(Optional ByVal intStandard As Integer = 0, Optional ByVal strOperator As String = Nothing,
                        Optional ByVal strBrand As String = Nothing, Optional ByVal intApplicant As Integer = 0)
         Dim frm = gfrmMeasMFM3000Search
