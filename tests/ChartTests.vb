@@ -84,15 +84,6 @@ Public Class ChartTests
         Return strFile
     End Function
 
-    ''' <summary>Screen shot of the display into the test folder, to look at.</summary>
-    Private Sub Shot(ByVal strName As String)
-        For intI = 1 To 10
-            Application.DoEvents()
-            Threading.Thread.Sleep(30)
-        Next
-        Process.Start("import", "-window root " & Path.Combine(Folder, strName)).WaitForExit()
-    End Sub
-
     Private Function LabelTexts(ByVal objAxis As Steema.TeeChart.Axis) As String()
         Return objAxis.Labels.Items.Select(Function(i) i.Text).ToArray()
     End Function
@@ -130,7 +121,6 @@ Public Class ChartTests
         Dim frmMeasurement = OpenMeasurement()
         ClickPosition(frmMeasurement, 3)
         ClickButton(frmMeasurement, "btnSpectrum")
-        Shot("ChartSpectrum.png")
         Dim tchSpectrum = gfrmSpectrumGraph.TChart1
         Assert.Equal("Spectrum for measurement Desk lamp according to Normal", gfrmSpectrumGraph.Text)
         Assert.Equal("Measurement Position # 3     Spot 3     RMS-Value: 300nT     Band width: 5Hz - 2.5kHz", tchSpectrum.Header.Text)
@@ -162,7 +152,6 @@ Public Class ChartTests
         StoreMeasurement(1)
         Dim frmMeasurement = OpenMeasurement()
         ClickButton(frmMeasurement, "btnGraph")
-        Shot("ChartEvent.png")
         Dim frmGraph = gfrmPositionGraph
         Assert.Equal("RMS values for positions in measurement Desk lamp according to Normal", frmGraph.Text)
         Assert.True(frmGraph.TChart1.Visible)
@@ -175,7 +164,6 @@ Public Class ChartTests
 
         Controls(frmGraph).OfType(Of RadioButton).First(Function(r) r.Name = "rbtnTime").PerformClick()
         Application.DoEvents()
-        Shot("ChartTime.png")
         Assert.False(frmGraph.TChart1.Visible)
         Assert.True(frmGraph.TChart2.Visible)
         Assert.Equal(New Date(2024, 3, 15, 10, 30, 40), CDate(Points(frmGraph.TChart2, "XData")(0)))
