@@ -145,7 +145,6 @@ Partial Class frmMain
         '
         Me.mnuFile.Index = 0
         Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFileDatabase, Me.mnuFileNew, Me.mnuFileOpen, Me.mnuSep1, Me.mnuFileApplicant, Me.mnuSep2, Me.mnuFileLanguage, Me.mnuFileConfig, Me.mnuSep3, Me.mnuFileExport, Me.mnuFileImport, Me.mnuSep4, Me.mnuFileExit})
-        Me.mnuFile.MergeType = System.Windows.Forms.MenuMerge.Remove
         Me.mnuFile.Text = "File"
         '
         'mnuFileDatabase
@@ -417,7 +416,6 @@ Partial Class frmMain
         'mnuInfoAbout
         '
         Me.mnuInfoAbout.Index = 0
-        Me.mnuInfoAbout.MergeType = System.Windows.Forms.MenuMerge.Remove
         Me.mnuInfoAbout.Text = "Om..."
         '
         'ErrorProvider1

@@ -469,7 +469,13 @@ Public Class DatabaseTests
         Dim strFile = Path.Combine(Folder, "DbExport.txt")
         If File.Exists(strFile) Then File.Delete(strFile)
         Answer(strFile, "OK")
-        Click(gfrmMain.mnuFileExportMeasurement)
+        ' The menu bar as the main window shows it while the maximized measurement form is open.
+        Assert.Equal(FormWindowState.Maximized, gfrmMain.ActiveMdiChild.WindowState)
+        Dim mnuShown As Menu = GetType(Form).GetProperty("ActiveMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(gfrmMain)
+        For Each mnuEntry In {gfrmMain.mnuFile, gfrmMain.mnuFileExport, gfrmMain.mnuFileExportMeasurement}
+            mnuShown = mnuShown.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = mnuEntry.Text)
+        Next
+        Click(mnuShown)
         Assert.Equal({"2000-01-01 00:00:00;1;5;2000;0;12.5;10.25;50;-1;-1", "2000-01-01 00:00:00;0;-1;-1;0;-1;-1;-1;-1;-1"}, File.ReadAllLines(strFile))
     End Sub
 
