@@ -322,7 +322,8 @@ Friend Class frmMain
                 ' Opening the search form closes any of the four measurement forms after a single
                 ' confirmation.
                 If (gfrmMeasMFM3000Search Is Nothing And gfrmMeasurementMFM3000Normal Is Nothing And _
-                        gfrmMeasurementMFM3000EN50366 Is Nothing And gfrmMeasurementMFM3000ICNIRP Is Nothing) = False Then
+                        gfrmMeasurementMFM3000EN50366 Is Nothing And gfrmMeasurementMFM3000ICNIRP Is Nothing And _
+                        gfrmMeasurementMFM3000IEC62233 Is Nothing) = False Then
                     If MessageBox.Show("Are you sure about closing existing form?", "MFM 3000 Software", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     Else
@@ -330,6 +331,7 @@ Friend Class frmMain
                         If Not gfrmMeasurementMFM3000Normal Is Nothing Then gfrmMeasurementMFM3000Normal.Close() : gfrmMeasurementMFM3000Normal = Nothing
                         If Not gfrmMeasurementMFM3000EN50366 Is Nothing Then gfrmMeasurementMFM3000EN50366.Close() : gfrmMeasurementMFM3000EN50366 = Nothing
                         If Not gfrmMeasurementMFM3000ICNIRP Is Nothing Then gfrmMeasurementMFM3000ICNIRP.Close() : gfrmMeasurementMFM3000ICNIRP = Nothing
+                        If Not gfrmMeasurementMFM3000IEC62233 Is Nothing Then gfrmMeasurementMFM3000IEC62233.Close() : gfrmMeasurementMFM3000IEC62233 = Nothing
                     End If
                 End If
 
@@ -634,23 +636,22 @@ Friend Class frmMain
                 End If
             Else
 
-                ' The standard number is stored before the close prompt, so it changes even when
-                ' the user keeps the form that is already open.
-                gclsCurrentMeasurement.MeasStandardNo = 1
-
                 ' The Is Nothing tests are joined with a non-short-circuit And. The prompt appears
                 ' if any one of these forms exists, and Yes closes all of them, not only the one
                 ' being replaced.
-                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
+                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And _
+                        gfrmNewMeasMFM3000IEC62233 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
                     If MessageBox.Show("Are you sure about closing existing form?", "MFM 3000 Software", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     Else
                         If Not gfrmNewMeasMFM3000Normal Is Nothing Then gfrmNewMeasMFM3000Normal.Close() : gfrmNewMeasMFM3000Normal = Nothing
                         If Not gfrmNewMeasMFM3000EN50366 Is Nothing Then gfrmNewMeasMFM3000EN50366.Close() : gfrmNewMeasMFM3000EN50366 = Nothing
+                        If Not gfrmNewMeasMFM3000IEC62233 Is Nothing Then gfrmNewMeasMFM3000IEC62233.Close() : gfrmNewMeasMFM3000IEC62233 = Nothing
                         If Not gfrmNewMeasMFM3000ICNIRP Is Nothing Then gfrmNewMeasMFM3000ICNIRP.Close() : gfrmNewMeasMFM3000ICNIRP = Nothing
                     End If
                 End If
 
+                gclsCurrentMeasurement.MeasStandardNo = 1
                 gfrmNewMeasMFM3000Normal = New frmNewMeasMFM3000Normal()
                 gfrmNewMeasMFM3000Normal.MdiParent = Me
                 gfrmNewMeasMFM3000Normal.Show()
@@ -679,18 +680,19 @@ Friend Class frmMain
                 End If
             Else
 
-                gclsCurrentMeasurement.MeasStandardNo = 2
-
-                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
+                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And _
+                        gfrmNewMeasMFM3000IEC62233 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
                     If MessageBox.Show("Are you sure about closing existing form?", "MFM 3000 Software", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     Else
                         If Not gfrmNewMeasMFM3000Normal Is Nothing Then gfrmNewMeasMFM3000Normal.Close() : gfrmNewMeasMFM3000Normal = Nothing
                         If Not gfrmNewMeasMFM3000EN50366 Is Nothing Then gfrmNewMeasMFM3000EN50366.Close() : gfrmNewMeasMFM3000EN50366 = Nothing
+                        If Not gfrmNewMeasMFM3000IEC62233 Is Nothing Then gfrmNewMeasMFM3000IEC62233.Close() : gfrmNewMeasMFM3000IEC62233 = Nothing
                         If Not gfrmNewMeasMFM3000ICNIRP Is Nothing Then gfrmNewMeasMFM3000ICNIRP.Close() : gfrmNewMeasMFM3000ICNIRP = Nothing
                     End If
                 End If
 
+                gclsCurrentMeasurement.MeasStandardNo = 2
                 gfrmNewMeasMFM3000EN50366 = New frmNewMeasMFM3000EN50366()
                 gfrmNewMeasMFM3000EN50366.MdiParent = Me
                 gfrmNewMeasMFM3000EN50366.Show()
@@ -719,18 +721,19 @@ Friend Class frmMain
                 End If
             Else
 
-                gclsCurrentMeasurement.MeasStandardNo = 3
-
-                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
+                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And _
+                        gfrmNewMeasMFM3000IEC62233 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
                     If MessageBox.Show("Are you sure about closing existing form?", "MFM 3000 Software", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     Else
                         If Not gfrmNewMeasMFM3000Normal Is Nothing Then gfrmNewMeasMFM3000Normal.Close() : gfrmNewMeasMFM3000Normal = Nothing
                         If Not gfrmNewMeasMFM3000EN50366 Is Nothing Then gfrmNewMeasMFM3000EN50366.Close() : gfrmNewMeasMFM3000EN50366 = Nothing
+                        If Not gfrmNewMeasMFM3000IEC62233 Is Nothing Then gfrmNewMeasMFM3000IEC62233.Close() : gfrmNewMeasMFM3000IEC62233 = Nothing
                         If Not gfrmNewMeasMFM3000ICNIRP Is Nothing Then gfrmNewMeasMFM3000ICNIRP.Close() : gfrmNewMeasMFM3000ICNIRP = Nothing
                     End If
                 End If
 
+                gclsCurrentMeasurement.MeasStandardNo = 3
                 gfrmNewMeasMFM3000ICNIRP = New frmNewMeasMFM3000ICNIRP()
                 gfrmNewMeasMFM3000ICNIRP.MdiParent = Me
                 gfrmNewMeasMFM3000ICNIRP.Show()
@@ -759,18 +762,19 @@ Friend Class frmMain
                 End If
             Else
 
-                gclsCurrentMeasurement.MeasStandardNo = 4
-
-                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
+                If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And _
+                        gfrmNewMeasMFM3000IEC62233 Is Nothing And gfrmNewMeasMFM3000ICNIRP Is Nothing) = False Then
                     If MessageBox.Show("Are you sure about closing existing form?", "MFM 3000 Software", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Exit Sub
                     Else
                         If Not gfrmNewMeasMFM3000Normal Is Nothing Then gfrmNewMeasMFM3000Normal.Close() : gfrmNewMeasMFM3000Normal = Nothing
                         If Not gfrmNewMeasMFM3000EN50366 Is Nothing Then gfrmNewMeasMFM3000EN50366.Close() : gfrmNewMeasMFM3000EN50366 = Nothing
+                        If Not gfrmNewMeasMFM3000IEC62233 Is Nothing Then gfrmNewMeasMFM3000IEC62233.Close() : gfrmNewMeasMFM3000IEC62233 = Nothing
                         If Not gfrmNewMeasMFM3000ICNIRP Is Nothing Then gfrmNewMeasMFM3000ICNIRP.Close() : gfrmNewMeasMFM3000ICNIRP = Nothing
                     End If
                 End If
 
+                gclsCurrentMeasurement.MeasStandardNo = 4
                 ' Standard 4 opens the same ICNIRP form class as standard 3; only MeasStandardNo
                 ' differs between the two.
                 gfrmNewMeasMFM3000ICNIRP = New frmNewMeasMFM3000ICNIRP()
@@ -949,8 +953,6 @@ Friend Class frmMain
                 End If
             Else
 
-                gclsCurrentMeasurement.MeasStandardNo = 5
-
                 ' This check also covers the IEC62233 form, so starting standard 5 closes it along
                 ' with the other three.
                 If (gfrmNewMeasMFM3000Normal Is Nothing And gfrmNewMeasMFM3000EN50366 Is Nothing And _
@@ -965,6 +967,7 @@ Friend Class frmMain
                     End If
                 End If
 
+                gclsCurrentMeasurement.MeasStandardNo = 5
                 gfrmNewMeasMFM3000IEC62233 = New frmNewMeasMFM3000IEC62233()
                 gfrmNewMeasMFM3000IEC62233.MdiParent = Me
                 gfrmNewMeasMFM3000IEC62233.Show()

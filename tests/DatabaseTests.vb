@@ -304,6 +304,41 @@ Public Class DatabaseTests
         Assert.Equal({"Nozzle", "Handle"}, Positions(clsMeas))
     End Sub
 
+    ' "No" to the close prompt of another New keeps the open form, which stores its own standard.
+    <Fact>
+    Public Sub KeptNewFormStoresItsOwnStandard()
+        StartProgram(NewDatabase("DbNewKept"))
+        Click(gfrmMain.mnuFileNew1)
+        Dim frm = gfrmNewMeasMFM3000Normal
+        frm.tbxDescription.Text = "Kitchen"
+        Messages.Clear()
+        Answer("No")
+        Click(gfrmMain.mnuFileNew4)
+        Assert.Equal({"Are you sure about closing existing form?"}, Messages)
+        Assert.Null(gfrmNewMeasMFM3000ICNIRP)
+        Answer("OK")
+        frm.btnSave.PerformClick()
+        Assert.Equal(1, Stored(1).MeasStandardNo)
+    End Sub
+
+    ' The other New entries treat an open IEC62233 New form as New ▸ IEC62233 does.
+    <Fact>
+    Public Sub NewNormalAsksBeforeClosingIEC62233Form()
+        StartProgram(NewDatabase("DbNewOverIEC"))
+        Click(gfrmMain.mnuFileNew5)
+        Dim frmIEC = gfrmNewMeasMFM3000IEC62233
+        Messages.Clear()
+        Answer("Yes")
+        Click(gfrmMain.mnuFileNew1)
+        Assert.Equal({"Are you sure about closing existing form?"}, Messages)
+        Assert.True(frmIEC.IsDisposed)
+        Assert.Null(gfrmNewMeasMFM3000IEC62233)
+        gfrmNewMeasMFM3000Normal.tbxDescription.Text = "Kitchen"
+        Answer("OK")
+        gfrmNewMeasMFM3000Normal.btnSave.PerformClick()
+        Assert.Equal(1, Stored(1).MeasStandardNo)
+    End Sub
+
     ' Close on a New form asks only while there are unsaved edits; No keeps the form.
     <Fact>
     Public Sub NewFormAsksBeforeClosingWithUnsavedEdits()
@@ -379,6 +414,11 @@ Public Class DatabaseTests
             Assert.Equal(If(intRow = 4, {"Nozzle", "Handle"}, {"P1"}), GridColumn(Controls(frm).OfType(Of DataGridView).First(), 1))
         Next
         Assert.Equal("Volta", gfrmMeasurementMFM3000IEC62233.tbxMeasObjectBrand.Text)
+        Dim frmIEC = gfrmMeasurementMFM3000IEC62233
+        Answer("Yes")
+        Click(gfrmMain.mnuFileOpen)
+        Assert.True(frmIEC.IsDisposed)
+        Assert.Null(gfrmMeasurementMFM3000IEC62233)
     End Sub
 
     ' The search form's filters: standard, operator, brand, applicant and the date range.
