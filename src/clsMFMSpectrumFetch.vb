@@ -78,6 +78,7 @@ Friend Class clsMFMSpectrumFetch
                 gflagUSBSend = True
             End If
             mintRxLen = 0
+            mflagReceiving = False
             gflagAck = False 'Get response from MFM3000
             gflagNAck = False
             gflagBusy = False

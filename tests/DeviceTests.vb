@@ -258,6 +258,20 @@ Public Class DeviceTests
         Assert.StartsWith("50.22;", strPeak)
     End Sub
 
+    ' A High Spectrum import closed half-way must not leave the next import waiting for packets.
+    <Fact>
+    Public Sub ImportClosedHalfWayLeavesNextImportClean()
+        StartWithInstrument("", "RMS=100", "Frequency=50")
+        Answer(Path.Combine(gstructConfig.MeasStoragePath, "High.txt"), "OK")
+        Click(gfrmMain.mnuFileImportHighSpectrum)
+        WaitFor(Function() gclsMFMSpectrumFetch.CurrentXmodemPacketNo > 3, 30)
+        Assert.Equal("Importing...", gclsMFMSpectrumFetch.StatusText)
+        Child(Of Button)(gfrmMFMSpectrumFetch, "btnClose").PerformClick()
+        Dim strFile = Path.Combine(gstructConfig.MeasStoragePath, "Low.txt")
+        Assert.Equal("Done!", ImportLowSpectrum(strFile))
+        Assert.Equal(2400, File.ReadAllLines(strFile).Length)
+    End Sub
+
     <Fact>
     Public Sub J20_EraseClosesOnAcknowledgeWithMemoryEmpty()
         StartWithInstrument("", "Stored=20240115100000,1,120,50")
