@@ -121,6 +121,11 @@ Module AccessImport
             'Get Table in the data reader
             dreader = cmdJet.ExecuteReader(CommandBehavior.Default)
 
+            'Init values
+            For i = 1 To UBound(idSeq)
+                idSeq(i) = 0
+            Next i
+
             ' Row n of the result goes to index n, counting from 1.
             i = 1
             Do While dreader.Read
@@ -184,6 +189,8 @@ Module AccessImport
                 End If
                 If Not IsDBNull(dreader.Item("STARTDATE")) Then
                     datStartDate(i) = CType(dreader.Item("STARTDATE"), Date)
+                Else
+                    datStartDate(i) = CDate("2001-01-01")
                 End If
                 If Not IsDBNull(dreader.Item("STARTTIME")) Then
                     ' Only the clock part of STARTTIME is used; its date part is ignored. For
@@ -195,6 +202,8 @@ Module AccessImport
                 End If
                 If Not IsDBNull(dreader.Item("STOPDATE")) Then
                     datStopDate(i) = CType(dreader.Item("STOPDATE"), Date)
+                Else
+                    datStopDate(i) = CDate("2001-01-01")
                 End If
                 If Not IsDBNull(dreader.Item("STOPTIME")) Then
                     datStopDate(i) = DateAdd(DateInterval.Hour, Hour(CType(dreader.Item("STOPTIME"), Date)), datStopDate(i))
