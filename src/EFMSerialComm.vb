@@ -20,6 +20,7 @@ Friend Class EFMSerialComm
     Private WithEvents tmrMonitorMeas As Timers.Timer
     Private strLastRequest As String
     Private strReceiveBuffer As String
+    Private ReadOnly objReceiveLock As New Object
     Private flagOnline As Boolean
     Private bytSerialCommErrorCount As Byte
     Private bytDataRequestValue As Byte
@@ -51,9 +52,9 @@ Friend Class EFMSerialComm
             ' the port closed for it.
             Me.CommDevice = objReg.GetValue("CommDevice", "---").ToString
             Me.Baudrate = CInt(objReg.GetValue("BaudRate", 0))
-            Me.ParityCode = CType(objReg.GetValue("ParityCode", System.IO.Ports.Parity.None), System.IO.Ports.Parity)
+            Me.ParityCode = DirectCast([Enum].Parse(GetType(System.IO.Ports.Parity), objReg.GetValue("ParityCode", System.IO.Ports.Parity.None).ToString), System.IO.Ports.Parity)
             Me.Databits = CByte(objReg.GetValue("Databits", 8))
-            Me.StopbitsCode = CType(objReg.GetValue("StopbitsCode", System.IO.Ports.StopBits.One), System.IO.Ports.StopBits)
+            Me.StopbitsCode = DirectCast([Enum].Parse(GetType(System.IO.Ports.StopBits), objReg.GetValue("StopbitsCode", System.IO.Ports.StopBits.One).ToString), System.IO.Ports.StopBits)
 
             ' Reached only if every value was read. Any exception returns False, and
             ' MonitorMeasInit retries up to three times.
@@ -303,10 +304,12 @@ Friend Class EFMSerialComm
         Static flagCommunicationError As Boolean
         Dim strMyName As String = strMeName & "_SerialCommunicationTimer"
         Dim intTimeOut As Integer
+        Dim strReply As String
 
         Try
             If SerialPortEFM.IsOpen Then
                 intTimeOut = TimeOutSeconds
+                strReply = ReceiveBufferText()
                 ' dtstartCommTimeOut starts at Date.MinValue, so the first call counts as a
                 ' time-out and adds 1 to the error count. Later, for a send at 10:00:00, the tick
                 ' at 10:00:05 times out and resends on that same tick.
@@ -314,6 +317,7 @@ Friend Class EFMSerialComm
                     flagCMbusy = False
                     flagSerialWaitingForResult = False
                     intSerialCommErrorCount += 1
+                    bytSerialCommErrorCount = CByte(Math.Min(intSerialCommErrorCount, Byte.MaxValue))
                     ' Three time-outs in a row mark a communication error. It is cleared only when
                     ' ReadMeasValues succeeds.
                     If intSerialCommErrorCount >= 3 Then
@@ -324,19 +328,22 @@ Friend Class EFMSerialComm
                     ' The buffer is logged as "Receive" before it is cleared. The log therefore
                     ' shows the reply to the previous request just ahead of the next "Send".
                     strLastRequest = RequestString
-                    If gflagCommLogging Then
-                        WriteMessageToLog("Receive " & strReceiveBuffer)
-                    End If
-                    ' Cleared before writing so the next reply does not join onto older text.
-                    strReceiveBuffer = Nothing
+                    SyncLock objReceiveLock
+                        If gflagCommLogging Then
+                            WriteMessageToLog("Receive " & strReceiveBuffer)
+                        End If
+                        ' Cleared before writing so the next reply does not join onto older text.
+                        strReceiveBuffer = Nothing
+                    End SyncLock
                     SerialPortEFM.Write(strLastRequest)
                     If gflagCommLogging Then
                         WriteMessageToLog("Send " & strLastRequest)
                     End If
                     flagSerialWaitingForResult = True
                     dtstartCommTimeOut = DateAndTime.Now
-                ElseIf ReadMeasValues(strReceiveBuffer) Then
+                ElseIf Not String.IsNullOrEmpty(strReply) AndAlso ReadMeasValues(strReply) Then
                     intSerialCommErrorCount = 0
+                    bytSerialCommErrorCount = 0
                     flagCommunicationError = False
                     flagCMbusy = True
                     flagSerialWaitingForResult = False
@@ -437,10 +444,18 @@ Friend Class EFMSerialComm
 
         If SerialPortEFM.IsOpen Then
             serialString = SerialPortEFM.ReadExisting
-            strReceiveBuffer += serialString
+            SyncLock objReceiveLock
+                strReceiveBuffer += serialString
+            End SyncLock
         End If
 
     End Sub
+
+    Private Function ReceiveBufferText() As String
+        SyncLock objReceiveLock
+            Return strReceiveBuffer
+        End SyncLock
+    End Function
 
     Friend ReadOnly Property RequestString() As String
         Get
@@ -554,7 +569,7 @@ Friend Class EFMSerialComm
         If lngFileLength > 1000000 Then
             KillFile(gstrMFMLogPath & "\MFM3000Error" & Format(Now, "yyyyMMddHH") & ".log")
             Rename(strTemp, gstrMFMLogPath & "\MFM3000Error" & Format(Now, "yyyyMMddHH") & ".log")
-            Rename(gstrMFMLogPath & "MFM3000Error.log", gstrMFMLogPath & "MFM3000Error" & Format(Now, "yyyyMMdd") & ".log")
+            If System.IO.File.Exists(gstrMFMLogPath & "\MFM3000Error.log") Then Rename(gstrMFMLogPath & "\MFM3000Error.log", gstrMFMLogPath & "\MFM3000Error" & Format(Now, "yyyyMMdd") & ".log")
         End If
         ' Each line starts with a "yyyy-MM-dd HH:mm:ss," timestamp.
         strSerialCommExchangeMessage = Format(Now, "yyyy-MM-dd HH:mm:ss") & "," & strSerialCommExchangeMessage
