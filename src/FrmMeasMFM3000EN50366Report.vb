@@ -89,7 +89,7 @@ Partial Friend Class frmMeasMFM3000EN50366Report
 
             ' get values from registry
             ' ===============================================
-            clsReg = Registry.LocalMachine.OpenSubKey(gstrRegistryPath, True)
+            clsReg = Registry.LocalMachine.OpenSubKey(gstrRegistryPath, False)
 
             ' On first run the key is created and both paths stay Nothing until chosen.
             If clsReg Is Nothing Then
@@ -315,11 +315,11 @@ Partial Friend Class frmMeasMFM3000EN50366Report
             clsWord.Range.Replace(cstrReport, gclsCurrentMeasurement.Description, False, False)
             clsWord.Range.Replace(cstrOperator, gclsCurrentMeasurement.TestOperator, False, False)
 
-            clsWord.Range.Replace(cstrCompanyName, gclsApplicant.CompanyName(intApplicantNo), False, False)
-            clsWord.Range.Replace(cstrDepartment, gclsApplicant.Department(intApplicantNo), False, False)
-            clsWord.Range.Replace(cstrAddress, gclsApplicant.Adress(intApplicantNo), False, False)
-            clsWord.Range.Replace(cstrCity, gclsApplicant.City(intApplicantNo), False, False)
-            clsWord.Range.Replace(cstrCountry, gclsApplicant.Country(intApplicantNo), False, False)
+            clsWord.Range.Replace(cstrCompanyName, If(intApplicantNo <= gclsApplicant.ItemCount, gclsApplicant.CompanyName(intApplicantNo), String.Empty), False, False)
+            clsWord.Range.Replace(cstrDepartment, If(intApplicantNo <= gclsApplicant.ItemCount, gclsApplicant.Department(intApplicantNo), String.Empty), False, False)
+            clsWord.Range.Replace(cstrAddress, If(intApplicantNo <= gclsApplicant.ItemCount, gclsApplicant.Adress(intApplicantNo), String.Empty), False, False)
+            clsWord.Range.Replace(cstrCity, If(intApplicantNo <= gclsApplicant.ItemCount, gclsApplicant.City(intApplicantNo), String.Empty), False, False)
+            clsWord.Range.Replace(cstrCountry, If(intApplicantNo <= gclsApplicant.ItemCount, gclsApplicant.Country(intApplicantNo), String.Empty), False, False)
 
             clsWord.Range.Replace(cstrBrand, gclsCurrentMeasurement.MeasObjectBrand, False, False)
             clsWord.Range.Replace(cstrType, gclsCurrentMeasurement.MeasObjectType, False, False)
