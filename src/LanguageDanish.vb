@@ -541,13 +541,13 @@ Public Function DanMonitorInfoText() As String
         ' so the first += gives just that sentence and the function never returns Nothing.
         strText += "lorrevexMonitor er et dataprogram for lokal overvågning og dataindsamling i cisterne på benzin stationer, depoter, forbrugermarked etc."
 
-        strText += "Udviklingen startede 1995 i samarbejde mellem Erik Holm,  lorrevex AB och Anders Lind, Galnotec Datateknik AB,  begge från Stockholm."
+        strText += " Udviklingen startede 1995 i samarbejde mellem Erik Holm,  lorrevex AB och Anders Lind, Galnotec Datateknik AB,  begge från Stockholm."
 
-        strText += "Udviklingen fortsætter og styres af dine ønskemål og din kritik,  alle reaktioner er velkommen."
+        strText += " Udviklingen fortsætter og styres af dine ønskemål og din kritik,  alle reaktioner er velkommen."
 
-        strText += "lorrevexMonitor logger lokalt Volumen, Niveau, Temperatur, Vandniveauå og Leveranser samt videre sender disse på komando ved opringning per telefon til lorrevexTank, et andet PC-program fra lorrevex for depoter og lign."
+        strText += " lorrevexMonitor logger lokalt Volumen, Niveau, Temperatur, Vandniveauå og Leveranser samt videre sender disse på komando ved opringning per telefon til lorrevexTank, et andet PC-program fra lorrevex for depoter og lign."
 
-        strText += "lorrevexMonitor kan hente måleværdier fra flere forskellige systemmer:"
+        strText += " lorrevexMonitor kan hente måleværdier fra flere forskellige systemmer:"
         '*********************  Info text end ************************
 
         Return strText
