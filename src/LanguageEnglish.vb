@@ -560,17 +560,17 @@ Module LanguageEnglish
         ' This first piece is assigned with =, which starts the text. Every later piece is
         ' appended with +=.
         retStr = "lorrevexMonitor is a Windows software for monitoring and data aquisition "
-        retStr += "in cisterns at gas stations, in fuel storages etc."
+        retStr += "in cisterns at gas stations, in fuel storages etc. "
         retStr += "The development started 1995 in cooperation with Anders Holm, "
         retStr += " lorrevex AB and Per Lindqvist, Northfield Systems AB, "
-        retStr += " both from Stockholm Sweden."
+        retStr += " both from Stockholm Sweden. "
         retStr += "The development continues and is guided by your wishes and critic, "
-        retStr += " all reactions are welcome."
+        retStr += " all reactions are welcome. "
         ' The three literals here are joined with & across line continuations into a single piece
         ' before += appends it. The spacing rule for the other pieces applies here too.
         retStr += "lorrevexMonitor logs locally Volume, Level, Temperature, Water level and " & _
-                  "Deliveriesand relays these data on request at telephone call from lorrevexTank, " & _
-                  "another PC program from lorrevex for depoes etc."
+                  "Deliveries and relays these data on request at telephone call from lorrevexTank, " & _
+                  "another PC program from lorrevex for depoes etc. "
         retStr += "lorrevexMonitor can fetch data from several different systems:"
 
         ' The result is one unbroken paragraph. A caller that wants line breaks has to add them.
