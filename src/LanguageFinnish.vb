@@ -256,8 +256,8 @@ Module LanguageFinnish
         gstrLge_MnuConfig_DDE = "DDE Configuration"
         gstrLge_MnuConfig_Delivery = "Delivery Configuration"
         gstrLge_MnuConfig_DistrArea = "Aluemäärittely"
-        gstrLge_MnuConfig_District = "Aluemäärittely"
         gstrLge_MnuConfig_District = "District Configuration"
+        gstrLge_MnuConfig_District = "Aluemäärittely"
         gstrLge_MnuConfig_Email = "Email Configuration"
         gstrLge_MnuConfig_FTP = "FTP Configuration"
         gstrLge_MnuConfig_Input = "Input Configuration"
@@ -475,7 +475,7 @@ Module LanguageFinnish
         gstrLge_UnZoom = "Unzoom"
         gstrLge_Update = "Update"
         gstrLge_UserName = "User Name"
-        gstrLge_UpperFreq = "Övre frekvens"
+        gstrLge_UpperFreq = "Upper frequency"
         ' Water and WaterLevel both read Vesi.
         gstrLge_Water = "Vesi"
         gstrLge_WaterLevel = "Vesi"
@@ -514,13 +514,13 @@ Module LanguageFinnish
         ' Keep each fragment's leading or trailing space when editing. Removing one joins two
         ' words, for example "...etc." followed directly by "The development...".
         s = s & "lorrevexMonitor is a Windows software for monitoring and data aquisition "
-        s = s & "in cisterns at gas stations, in fuel storages etc."
+        s = s & "in cisterns at gas stations, in fuel storages etc. "
         s = s & "The development started 1995 in cooperation with Jane Sample, "
         s = s & " lorrevex AB and John Example, Fabrikam Systems Ltd, "
-        s = s & " both from Stockholm Sweden."
+        s = s & " both from Stockholm Sweden. "
         s = s & "The development continues and is guided by your wishes and critic, "
-        s = s & " all reactions are welcome."
-        s = s & "lorrevexMonitor logs locally Volume, Level, Temperature, Water level and Deliveriesand relays these data on request at telephone call from lorrevexTank, another PC program from lorrevex for depoes etc."
+        s = s & " all reactions are welcome. "
+        s = s & "lorrevexMonitor logs locally Volume, Level, Temperature, Water level and Deliveries and relays these data on request at telephone call from lorrevexTank, another PC program from lorrevex for depoes etc. "
         s = s & "lorrevexMonitor can fetch data from several different systems:"
 
 
