@@ -93,7 +93,7 @@ Module LanguageFrench
         ' The hint in brackets uses "a" for année, which is the French way of writing a year-month
         ' input such as 2024-03. Here it is only display text, and this sub checks no input
         ' against it.
-        gstrLge_DeleteBeforePeriod = "Effacer tous les données loggées depuis (aaaa-mm):"
+        gstrLge_DeleteBeforePeriod = "Effacer tous les données loggées avant (aaaa-mm):"
         gstrLge_DeleteLogg = "Delete Logg data" 'no translation
         gstrLge_DeletingCompleted = "Suppression terminée!"
         gstrLge_DeletingInProgress = "Suppression en cours..."
@@ -350,7 +350,7 @@ Module LanguageFrench
         gstrLge_Options = "Options"
         gstrLge_OrderNo = "Commande No"
         gstrLge_Organization = "Organization" 'no translation
-        gstrLge_Output = "Quitter"
+        gstrLge_Output = "Sortie"
         gstrLge_Overfilled = "Overfilled" ' NOT TRANSLATED
         gstrLge_Parity = "Parité"
         gstrLge_Passed = "Passé"
@@ -473,7 +473,7 @@ Module LanguageFrench
         gstrLge_UnZoom = "Dézommer"
         gstrLge_Update = "Mise à jour"
         gstrLge_UserName = "Nom d'utilisateur"
-        gstrLge_UpperFreq = "Övre frekvens" 'no translation
+        gstrLge_UpperFreq = "Upper frequency" 'no translation
         gstrLge_Water = "Eau"
         gstrLge_WaterLevel = "Niveau d'eau"
         gstrLge_WaterLevelAlarm = "Alarme eau"
@@ -511,20 +511,20 @@ Module LanguageFrench
         ' The pieces are joined with no separator. Any space or line break between sentences has
         ' to be written inside the literals themselves.
         strText += "lorrevexMonitor is a Windows software for monitoring and data aquisition "
-        strText += "in cisterns at gas stations, in fuel storages etc."
+        strText += "in cisterns at gas stations, in fuel storages etc. "
 
         strText += "The development started 1995 in cooperation with Lars Holm, "
         strText += " lorrevex AB and Karl Strand, Granvik Konsult HB, "
-        strText += " both from Stockholm Sweden."
+        strText += " both from Stockholm Sweden. "
 
         strText += "The development continues and is guided by your wishes and critic, "
-        strText += " all reactions are welcome."
+        strText += " all reactions are welcome. "
 
         ' The & _ continuation first builds one longer literal from two lines, and only then is it
         ' added to strText. A space needed at the join between those two lines has to sit inside
         ' one of the two quoted parts.
-        strText += "lorrevexMonitor logs locally Volume, Level, Temperature, Water level and Deliveries" & _
-                    "and relays these data on request at telephone call from lorrevexTank, another PC program from lorrevex for depoes etc."
+        strText += "lorrevexMonitor logs locally Volume, Level, Temperature, Water level and Deliveries " & _
+                    "and relays these data on request at telephone call from lorrevexTank, another PC program from lorrevex for depoes etc. "
 
         ' This is the last piece added before the return, so the returned text ends with this
         ' literal.
