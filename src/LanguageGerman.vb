@@ -491,7 +491,7 @@ Module LanguageGerman
         gstrLge_UnZoom = "Verkleinern"
         gstrLge_Update = "Aktualisieren"
         gstrLge_UserName = "Benutzer Name"
-        gstrLge_UpperFreq = "Övre frekvens"
+        gstrLge_UpperFreq = "Obere Frequenz"
         gstrLge_Water = "Wasser"
         gstrLge_WaterLevel = "Wasserpegel"
         gstrLge_WaterLevelAlarm = "Wasser Alarm"
@@ -527,15 +527,15 @@ Module LanguageGerman
         ' This piece starts with a space so that it continues the sentence begun in the previous
         ' piece.
         strTemp += " Überwachung von Füllständen in Tanklagern und Tankstellen."
-        strTemp += "Die Entwicklung und Programierung begann 1990 in Zusammenarbeit mit Karl Beispiel,"
+        strTemp += " Die Entwicklung und Programierung begann 1990 in Zusammenarbeit mit Karl Beispiel,"
         strTemp += " lorrevex AB und Hans Muster, Galnotec Datateknik AB,"
         strTemp += " in Stockholm, Schweden."
-        strTemp += "Die Programierer sind offen und dankbar für Anregungen und Kritik."
+        strTemp += " Die Programierer sind offen und dankbar für Anregungen und Kritik."
         ' The trailing space here separates this piece from the word that starts the next piece.
-        strTemp += "lorrevexMonitor registriert und überwacht Füllstände, Temperaturen, Wasserpegel "
+        strTemp += " lorrevexMonitor registriert und überwacht Füllstände, Temperaturen, Wasserpegel "
         strTemp += "und Lieferungen in Tanklagern und Tankstellen."
-        strTemp += "Die Daten können im Netzwerk abgefragt und verarbeitet werden."
-        strTemp += "lorrevexMonitor kann Daten von folgenden Systemen abfragen und verarbeiten:"
+        strTemp += " Die Daten können im Netzwerk abgefragt und verarbeitet werden."
+        strTemp += " lorrevexMonitor kann Daten von folgenden Systemen abfragen und verarbeiten:"
         ' Assigning to the function name sets the return value. Because this is the last
         ' statement, it acts the same as Return strTemp. The text ends at the colon of its final
         ' sentence, and nothing is appended after it here.
