@@ -612,10 +612,10 @@ Friend Module LanguageNorwegian
 
         ' The pieces are joined with += and nothing is added between them. Any space or line break
         ' between sentences has to be inside the literals themselves.
-        strInfo = "lorrevexMonitor er et dataprogram for lokal overvåkning og datainnsamling i tanker på bensinstasjoner, i brenseldepot etc."
-        strInfo += "Utviklingen startet i 1995 i samarbeid mellom Lars Holm,  lorrevex AB og Per Dahl, Galnotec Datateknik AB,  begge fra Stockholm."
-        strInfo += "Utviklingen fortsetter og styres av dine ønsker og din kritikk,  alle reaksjoner er velkomne."
-        strInfo += "lorrevexMonitor logger lokalt Volum, Nivå, Temperatur, Vannivå og leveranser samt vidarebefordrer disse på begjæring vid oppringning per telefon til lorrevexTank, et annet PC-program fra lorrevex for depoer og lignende."
+        strInfo = "lorrevexMonitor er et dataprogram for lokal overvåkning og datainnsamling i tanker på bensinstasjoner, i brenseldepot etc. "
+        strInfo += "Utviklingen startet i 1995 i samarbeid mellom Lars Holm,  lorrevex AB og Per Dahl, Galnotec Datateknik AB,  begge fra Stockholm. "
+        strInfo += "Utviklingen fortsetter og styres av dine ønsker og din kritikk,  alle reaksjoner er velkomne. "
+        strInfo += "lorrevexMonitor logger lokalt Volum, Nivå, Temperatur, Vannivå og leveranser samt vidarebefordrer disse på begjæring vid oppringning per telefon til lorrevexTank, et annet PC-program fra lorrevex for depoer og lignende. "
         ' The text ends on a colon, and nothing in this function follows it.
         strInfo += "lorrevexMonitor kan hente måleverdier fra flera ulike målesystem:"
 
