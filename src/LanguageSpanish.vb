@@ -487,7 +487,7 @@ Friend Module LanguageSpanish
         gstrLge_UnZoom = "Unzoom"
         gstrLge_Update = "Actualizar"
         gstrLge_UserName = "Nombre Usuario"
-        gstrLge_UpperFreq = "Övre frekvens"
+        gstrLge_UpperFreq = "Frecuencia superior"
         gstrLge_Water = "Agua"
         gstrLge_WaterLevel = "Nivel agua"
         gstrLge_WaterLevelAlarm = "Alarma de agua"
@@ -523,13 +523,13 @@ Friend Module LanguageSpanish
         Dim instrText As String
         instrText = "lorrevexMonitor es un software basado en Windows para el control y adquisición de datos"
         ' Both operands are String, so + concatenates here rather than adding numbers.
-        instrText = instrText + " de los depósitos de estaciones de servicio, almacenes fiscales, etc."
+        instrText = instrText + " de los depósitos de estaciones de servicio, almacenes fiscales, etc. "
         instrText = instrText + "El desarrollo empezó en 1995 con cooperación de Lars Ejemplar,"
         instrText = instrText + " lorrevex AB y Karl Muestrasson, Ejemplosistemas S.L.,"
-        instrText = instrText + " ambos de Estocolmo, Suecia."
+        instrText = instrText + " ambos de Estocolmo, Suecia. "
         instrText = instrText + "El desarrollo continua y está abierto a comentarios y críticas,"
-        instrText = instrText + " cualquier contacto será bien recibido."
-        instrText = instrText + "lorrevexMonitor obtiene el volumen local, nivel, temperatura, nivel de agua, abastecimientos y estado de relés, desde una llamada telefónica producida desde el lorrevexMonitor"
+        instrText = instrText + " cualquier contacto será bien recibido. "
+        instrText = instrText + "lorrevexMonitor obtiene el volumen local, nivel, temperatura, nivel de agua, abastecimientos y estado de relés, desde una llamada telefónica producida desde el lorrevexMonitor. "
         ' The text ends with this colon and has no trailing space or line break, so whatever is
         ' shown after it follows directly.
         instrText = instrText + "lorrevexMonitor puede capturar los datos de los siguientes diferentes sistemas:"
