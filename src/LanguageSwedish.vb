@@ -565,12 +565,12 @@ Module LanguageSwedish
         ' The first line assigns rather than appends, so the text always begins with this
         ' sentence.
         strInfo = "lorrevexMonitor är ett datorprogram för lokal övervakning och datainsamling i cisterner på bensinstationer, i bränsleförråd etc."
-        strInfo = strInfo & "Utvecklingen startade 1995 i samarbete mellan Anna Berg,  lorrevex AB och Per Lind, Galnotec Datateknik AB,  bägge från Stockholm."
-        strInfo = strInfo & "Utvecklingen fortsätter och styrs av dina önskemål och din kritik,  alla reaktioner är välkomna."
+        strInfo = strInfo & " Utvecklingen startade 1995 i samarbete mellan Anna Berg,  lorrevex AB och Per Lind, Galnotec Datateknik AB,  bägge från Stockholm."
+        strInfo = strInfo & " Utvecklingen fortsätter och styrs av dina önskemål och din kritik,  alla reaktioner är välkomna."
         ' Each step appends with & and no separator. Any space or punctuation between sentences
         ' has to be inside the literals themselves.
-        strInfo = strInfo & "lorrevexMonitor loggar lokalt Volym, Nivå, Temperatur, Vattennivå och leveranser samt vidarebefordrar dessa på begäran vid uppringning per telefon till lorrevexTank, ett annat PC-program från lorrevex för depåer och liknande."
-        strInfo = strInfo & "lorrevexMonitor kan hämta mätvärden från flera olika mätsystem:"
+        strInfo = strInfo & " lorrevexMonitor loggar lokalt Volym, Nivå, Temperatur, Vattennivå och leveranser samt vidarebefordrar dessa på begäran vid uppringning per telefon till lorrevexTank, ett annat PC-program från lorrevex för depåer och liknande."
+        strInfo = strInfo & " lorrevexMonitor kan hämta mätvärden från flera olika mätsystem:"
 
         ' The result is returned by assigning to the function name. This line runs on every path,
         ' so the caller never receives Nothing.
