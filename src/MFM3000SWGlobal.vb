@@ -401,9 +401,9 @@ Module MFM3000SWGlobal
                 gintCurrentViewPositionNo = gintCurrentViewPositionNo - 1
 
 
-                ' This compares the 1-based position number with the 0-based index of the first
-                ' visible row.
-                If gintCurrentViewPositionNo < dgridPositions.FirstDisplayedScrollingRowIndex And gintCurrentViewPositionNo > 1 Then
+                ' This compares the 0-based row index of the position with the 0-based index of
+                ' the first visible row.
+                If (gintCurrentViewPositionNo - 1) < dgridPositions.FirstDisplayedScrollingRowIndex And gintCurrentViewPositionNo > 0 Then
                     'If  position not visible
                     dgridPositions.FirstDisplayedScrollingRowIndex -= 1
                 End If
@@ -490,8 +490,8 @@ Module MFM3000SWGlobal
 
 
                 ' The grid scrolls by one row only when the new position lies past the visible
-                ' rows and is below Rows.Count - 1.
-                If gintCurrentViewPositionNo > (dgridPositions.FirstDisplayedScrollingRowIndex + dgridPositions.DisplayedRowCount(False)) And gintCurrentViewPositionNo < (dgridPositions.Rows.Count - 1) Then
+                ' rows and is within Rows.Count.
+                If gintCurrentViewPositionNo > (dgridPositions.FirstDisplayedScrollingRowIndex + dgridPositions.DisplayedRowCount(False)) And gintCurrentViewPositionNo <= dgridPositions.Rows.Count Then
                     'If  position not visible
                     dgridPositions.FirstDisplayedScrollingRowIndex += 1
                 End If
@@ -681,6 +681,11 @@ Module MFM3000SWGlobal
         PrinterString(grphPage, strHeader, fontHeader, brushText, 100, 100, 600, Drawing.StringAlignment.Center, 1)
         PrinterString(grphPage, strDescription, fontDescription, brushText, 100, CSng(140), 600, Drawing.StringAlignment.Center, 1)
         PrinterString(grphPage, "Page " & intPageNo.ToString, fontPage, brushText, 100, CSng(150), 600, Drawing.StringAlignment.Far, 1)
+
+        fontHeader.Dispose()
+        fontDescription.Dispose()
+        fontPage.Dispose()
+        brushText.Dispose()
 
     End Sub
 
@@ -886,6 +891,7 @@ Module MFM3000SWGlobal
                             PelsalixGlobal.ErrorLogWrite(lcstrThisProc, "FT_Read_String error " & FT_Status.ToString)
                             ' With the handle at 0, the check at the top skips all polling until
                             ' OpenUSBDevice3000 runs again.
+                            CloseUSBDevice3000()
                             FT_CurrentHandle(gintCurrentDeviceNo) = 0
                         End If
 
@@ -898,6 +904,7 @@ Module MFM3000SWGlobal
                 Else
                     'FT_Status <> FT_OK
                     PelsalixGlobal.ErrorLogWrite(lcstrThisProc, "FT_GetQueueStatus error " & FT_Status.ToString)
+                    CloseUSBDevice3000()
                     FT_CurrentHandle(gintCurrentDeviceNo) = 0
                 End If
             End If
@@ -939,23 +946,23 @@ Module MFM3000SWGlobal
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
                 intPos = InStr(strMessage, gcstrSemikolon)
-                gintPowerMode(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
+                PelsalixGlobal.gintPowerMode(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
                 intPos = InStr(strMessage, gcstrSemikolon)
-                gintBatteryStatus(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
+                PelsalixGlobal.gintBatteryStatus(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
                 intPos = InStr(strMessage, gcstrSemikolon)
-                gintBootError(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
+                PelsalixGlobal.gintBootError(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
                 intPos = InStr(strMessage, gcstrSemikolon)
-                gintSavedSpectrumCount(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
+                PelsalixGlobal.gintSavedSpectrumCount(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
                 intPos = InStr(strMessage, gcstrSemikolon)
-                gintLoggStatus(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
+                PelsalixGlobal.gintLoggStatus(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
                 strMessage = Mid(strMessage, intPos + 1)
 
                 intPos = InStr(strMessage, gcstrSemikolon)
@@ -979,8 +986,8 @@ Module MFM3000SWGlobal
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
                 intPos = InStr(strMessage, gcstrSemikolon)
-                ' These values go to the PelsalixGlobal arrays, not to the private arrays of this
-                ' module that :SYST:CONFIG= fills.
+                ' These values go to the PelsalixGlobal arrays, the same ones that :SYST:CONFIG=
+                ' fills.
                 PelsalixGlobal.gintPowerMode(gintCurrentDeviceNo) = CInt(Left(strMessage, intPos - 1))
                 strMessage = Mid(strMessage, intPos + 1)
                 '----------------------------------------------------------------
