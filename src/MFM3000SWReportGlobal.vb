@@ -142,25 +142,28 @@ Module MFM3000SWReportGlobal
                 If InStr(doc.Range.Text, mstrSpecDescr(i)) > 0 Then
                     ' get measurement view
                     gfrmSpectrumGraph = New frmSpectrumGraph
-                    gfrmSpectrumGraph.Activate()
-                    gfrmSpectrumGraph.Hide()
-                    ' The view position and band are set before SetGraphSpectrum and stay set
-                    ' after the loop.
-                    gintCurrentViewPositionNo = i
-                    gintCurrentViewBandNo = 1
+                    Try
+                        gfrmSpectrumGraph.Activate()
+                        gfrmSpectrumGraph.Hide()
+                        ' The view position and band are set before SetGraphSpectrum and stay set
+                        ' after the loop.
+                        gintCurrentViewPositionNo = i
+                        gintCurrentViewBandNo = 1
 
-                    gfrmSpectrumGraph.SetGraphSpectrum()
+                        gfrmSpectrumGraph.SetGraphSpectrum()
 
-                    ' copy the view
-                    gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
+                        ' copy the view
+                        gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
 
-                    ' The evaluator reads TChart1's size, so the form must stay open until this
-                    ' replacement is done. Tempgraph.gif is a relative path and is overwritten for
-                    ' each position.
-                    doc.Range.Replace(New Regex(mstrSpecDescr(i)), AddressOf InlcudeTempGraphFileEvaluator, False)
-
-                    gfrmSpectrumGraph.Close()
-                    gfrmSpectrumGraph = Nothing
+                        ' The evaluator reads TChart1's size, so the form must stay open until this
+                        ' replacement is done. Tempgraph.gif is a relative path and is overwritten for
+                        ' each position.
+                        doc.Range.Replace(New Regex(mstrSpecDescr(i)), AddressOf InlcudeTempGraphFileEvaluator, False)
+                    Finally
+                        gfrmSpectrumGraph.Close()
+                        gfrmSpectrumGraph.Dispose()
+                        gfrmSpectrumGraph = Nothing
+                    End Try
 
                 End If
             Next i
@@ -235,7 +238,7 @@ Module MFM3000SWReportGlobal
                     ' and the last cell of the row
                     builder.InsertCell()
                     ' An RMS value of -1 is written as "*".
-                    builder.Writeln(gclsCurrentMeasurement.RMSValue(i, 1).ToString.Replace("-1", "*"))
+                    builder.Writeln(If(gclsCurrentMeasurement.RMSValue(i, 1).ToString = "-1", "*", gclsCurrentMeasurement.RMSValue(i, 1).ToString))
                     builder.EndRow()
                 End If
             Next i
