@@ -2,6 +2,7 @@ Imports System.Data.OleDb
 Imports System.Data.SqlTypes
 Imports System.Object
 Imports System.IO
+Imports System.Globalization
 
 
 Module MFMAccess
@@ -250,7 +251,7 @@ Module MFMAccess
 
             ndxNew2.Name = "IndexNo"
             ndxNew2.PrimaryKey = False
-            ndxNew2.Columns.Append("XindexNo")
+            ndxNew2.Columns.Append("IndexNo")
             ndxNew2.Columns(0).SortOrder = ADOX.SortOrderEnum.adSortAscending
 
             If blnTableExists = True Then
@@ -757,17 +758,20 @@ Module MFMAccess
         Try
 
             ' The compacted copy is written to TempDB.mdb in the program folder and is then
-            ' renamed over the configured database path.
+            ' copied over the configured database path. A copy left from an earlier run is
+            ' removed first.
+            If File.Exists(Application.StartupPath & "\TempDB.mdb") Then Kill(Application.StartupPath & "\TempDB.mdb")
             jroEngine.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gstructConfig.DatabaseName, _
                                       "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\TempDB.mdb")
 
-            ' Kill is reached only when CompactDatabase has succeeded, so a failed compact leaves
-            ' the original file untouched. Errors from all three steps are dropped without a log
-            ' entry.
-            Kill(gstructConfig.DatabaseName)
-            Rename(Application.StartupPath & "\TempDB.mdb", gstructConfig.DatabaseName)
+            ' The copy is reached only when CompactDatabase has succeeded, so a failed compact
+            ' leaves the original file untouched. Errors are written to the log.
+            File.Copy(Application.StartupPath & "\TempDB.mdb", gstructConfig.DatabaseName, True)
+            Kill(Application.StartupPath & "\TempDB.mdb")
 
         Catch ex As Exception
+
+            Call ErrorLogWrite(strProcName, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message)
 
         End Try
 
@@ -1494,10 +1498,10 @@ Module MFMAccess
                 ' ===================================== Measurement data to append ===================================== *
 
                 strSQL += " VALUES(" & gclsCurrentMeasurement.IDNo.ToString & ","
-                ' The date goes in as a #...# literal built from the date's default string form,
-                ' not as a parameter. It adds no placeholder and does not shift the order of the
-                ' text parameters.
-                strSQL += " #" & gclsCurrentMeasurement.MeasDate & "#,"
+                ' The date goes in as a #...# literal in month/day/year form of the invariant
+                ' culture, not as a parameter. It adds no placeholder and does not shift the order
+                ' of the text parameters.
+                strSQL += " #" & gclsCurrentMeasurement.MeasDate.ToString("MM/dd/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
                 strSQL += " " & gclsCurrentMeasurement.MeasStandardNo.ToString & ","
                 strSQL += " " & gclsCurrentMeasurement.ApplicantNo.ToString & ","
                 strSQL += " " & SqlTextParameter(dbCmnd, gclsCurrentMeasurement.Description) & ","
@@ -1549,7 +1553,7 @@ Module MFMAccess
                 ' An update leaves MeasNo and MeasStandardNo unchanged. Every other column is
                 ' rewritten from gclsCurrentMeasurement.
                 strSQL = "UPDATE tblMeasurement SET"
-                strSQL += " [MeasDate] = #" & gclsCurrentMeasurement.MeasDate & "#,"
+                strSQL += " [MeasDate] = #" & gclsCurrentMeasurement.MeasDate.ToString("MM/dd/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#,"
                 strSQL += " [Description] = " & SqlTextParameter(dbCmnd, gclsCurrentMeasurement.Description) & ","
                 strSQL += " [ApplicantNo] = " & gclsCurrentMeasurement.ApplicantNo.ToString & ","
                 strSQL += " [MeasObjectBrand] = " & SqlTextParameter(dbCmnd, gclsCurrentMeasurement.MeasObjectBrand) & ","
@@ -1960,7 +1964,7 @@ Module MFMAccess
             strSQL += " VALUES(" & gclsCurrentMeasurement.IDNo.ToString & ","
             strSQL += " " & intPosNo.ToString & ","
             strSQL += " " & SqlTextParameter(dbCmnd, gclsCurrentMeasurement.PosDescription(intPosNo)) & ","
-            strSQL += " #" & gclsCurrentMeasurement.MeasPositionDate(intPosNo) & "#);"
+            strSQL += " #" & gclsCurrentMeasurement.MeasPositionDate(intPosNo).ToString("MM/dd/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#);"
 
             dbCmnd.CommandText = strSQL
             intRes = dbCmnd.ExecuteNonQuery
@@ -2037,7 +2041,7 @@ Module MFMAccess
                 ' The Description column gets at most the first 50 characters of the position
                 ' description. Left turns Nothing into an empty string.
                 strSQL += " " & SqlTextParameter(dbCmnd, Left(gclsCurrentMeasurement.PosDescription(intPosNo), 50)) & ","
-                strSQL += " #" & gclsCurrentMeasurement.MeasPositionDate(intPosNo) & "#);"
+                strSQL += " #" & gclsCurrentMeasurement.MeasPositionDate(intPosNo).ToString("MM/dd/yyyy HH:mm:ss", CultureInfo.InvariantCulture) & "#);"
 
                 dbCmnd.CommandText = strSQL
                 intRes = dbCmnd.ExecuteNonQuery

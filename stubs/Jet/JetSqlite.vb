@@ -122,7 +122,7 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' Jet SQL as the program sends it, made acceptable to SQLite: "DELETE * FROM" loses its
-        ''' star, and #date# literals (written in the current culture) become quoted stored dates.
+        ''' star, and #date# literals (month/day/year) become quoted stored dates.
         ''' Text in quotes and names in brackets are left alone.
         ''' </summary>
         Friend Shared Function Translate(ByVal strSQL As String) As String
@@ -164,16 +164,10 @@ Namespace Global.System.Data.OleDb
 
         End Function
 
-        ''' <summary>A date literal in the current culture; a time alone means Jet's day zero.</summary>
+        ''' <summary>A date literal in month/day/year form, as Jet reads it; a time alone means Jet's day zero.</summary>
         Private Shared Function ParseDate(ByVal strDate As String) As Date
 
-            Dim dte As Date
-
-            If Not Date.TryParse(strDate, CultureInfo.CurrentCulture, DateTimeStyles.NoCurrentDateDefault, dte) Then
-                dte = Date.Parse(strDate, CultureInfo.InvariantCulture, DateTimeStyles.NoCurrentDateDefault)
-            End If
-
-            Return dte
+            Return Date.Parse(strDate, CultureInfo.InvariantCulture, DateTimeStyles.NoCurrentDateDefault)
 
         End Function
 
