@@ -100,11 +100,11 @@ Module MFMSQLServer
         Catch ex As Exception
             ErrorLogWrite(conRoutine, ex.Source & ": " & ex.GetType.ToString() & "/" & ex.Message)
         Finally
-            SQLCmd.Dispose()
-            If SQLConn.State = ConnectionState.Open Then
+            If SQLCmd IsNot Nothing Then SQLCmd.Dispose()
+            If SQLConn IsNot Nothing AndAlso SQLConn.State = ConnectionState.Open Then
                 SQLConn.Close()
             End If
-            SQLConn.Dispose()
+            If SQLConn IsNot Nothing Then SQLConn.Dispose()
             GC.Collect()
             GC.WaitForPendingFinalizers()
         End Try
@@ -414,7 +414,7 @@ Module MFMSQLServer
                 SQLCmd.Connection = SQLConn
 
                 strSQL = "USE " & SQLQuoteName(strDatabase) & " "
-                strSQL = "ALTER TABLE " & strTable & " ADD PRIMARY KEY (" & strSpecification & ")"
+                strSQL = strSQL & "ALTER TABLE " & strTable & " ADD PRIMARY KEY (" & strSpecification & ")"
 
                 SQLCmd.CommandText = strSQL
                 SQLCmd.ExecuteNonQuery()
@@ -459,7 +459,8 @@ Module MFMSQLServer
                 SQLCmd.Connection = SQLConn
 
                 strSQL = "USE " & SQLQuoteName(strDatabase) & " "
-                strSQL = "ALTER TABLE " & strTable & " DROP PRIMARY KEY (" & strSpecification & ")"
+                strSQL = strSQL & "DECLARE @pk sysname, @s nvarchar(4000) SELECT @pk = name FROM sysobjects WHERE xtype = 'PK' AND parent_obj = OBJECT_ID(N'" & Replace(strTable, "'", "''") & "') "
+                strSQL = strSQL & "IF @pk IS NOT NULL BEGIN SET @s = N'ALTER TABLE " & Replace(strTable, "'", "''") & " DROP CONSTRAINT ' + QUOTENAME(@pk) EXEC(@s) END"
                 SQLCmd.CommandText = strSQL
                 SQLCmd.ExecuteNonQuery()
 
@@ -521,7 +522,7 @@ Module MFMSQLServer
         Catch ex As Exception
             ErrorLogWrite(conRoutine, ex.Source & ": " & ex.GetType.ToString() & "/" & ex.Message)
         Finally
-            SQLConn.Dispose()
+            If SQLConn IsNot Nothing Then SQLConn.Dispose()
             GC.Collect()
             GC.WaitForPendingFinalizers()
         End Try
