@@ -214,13 +214,13 @@ Module USBCommGlobal
                             ' Data builds up across timer ticks, so a frame split over several
                             ' reads is joined here. The buffer is kept until a full frame or an
                             ' ACK, NAK or CAN character has arrived.
-                            mstrCommunicationTimerString = mstrCommunicationTimerString & Trim(strPageInput)
+                            mstrCommunicationTimerString = mstrCommunicationTimerString & Left(strPageInput, intBytesReturned)
                             If gflagCommLogging = True Then
-                                ' The raw read is logged before it is trimmed.
+                                ' The raw read is logged before it is cut to the bytes returned.
                                 CommLogWrite("Receive: " & strPageInput)
                             End If
                             intPosition2 = InStr(mstrCommunicationTimerString, Chr(STX))
-                            intPosition3 = InStr(mstrCommunicationTimerString, Chr(ETX))
+                            intPosition3 = InStr(intPosition2 + 1, mstrCommunicationTimerString, Chr(ETX))
 
                             ' The flags are cleared on every tick that read bytes, so they only
                             ' reflect the latest read.
@@ -228,8 +228,7 @@ Module USBCommGlobal
                             gflagNAck = False
                             gflagBusy = False
                             ' A complete frame takes precedence over ACK, NAK and CAN. An ETX that
-                            ' comes before the first STX is not treated as a frame, and the buffer
-                            ' stays as it is.
+                            ' comes before the first STX is skipped.
                             If intPosition2 > 0 And intPosition3 > intPosition2 Then
                                 ' The checksum is the three decimal digits just before ETX. For
                                 ' the buffer STX,"ABC198",ETX with STX at 1 and ETX at 8, Mid(buf,
@@ -273,6 +272,7 @@ Module USBCommGlobal
                 End If
             End If
         Catch ex As Exception
+            mstrCommunicationTimerString = Nothing
             ErrorLogWrite(strProcessName, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message & " #" & intStep.ToString)
             MessageBox.Show(LanguageGlobal.gstrLge_UnexpectedError & ":" & ex.GetType.ToString & "/" & ex.Message & "/" & strProcessName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
