@@ -75,9 +75,10 @@ Friend Class clsMFMStorageFetch
       ' "007".
       strStringSend = Chr(2) & strCommand & Format(Checksum(strCommand), "000") & Chr(3)
       MFMSendString(strStringSend)
+      gflagUSBSend = True
     End If
 
-    ' -1 means the status reply has not arrived yet. FetchTimer does nothing until
+    ' -1 means the status reply has not arrived yet. FetchTimer repeats the status query until
     ' ReadStorageHandlerMessage sets the count and starts at spectrum 1.
     mintCount = -1
 
@@ -94,10 +95,22 @@ Friend Class clsMFMStorageFetch
 
   Friend Sub FetchTimer()
     Const stringLoading As String = ":FETC:SPECT:STOR?"
+    Const stringStatus As String = ":STAT:SYST?"
 
     Dim strStringSend As String
 
     Call CommunicationTimer()
+
+    ' The status reply has not been handled yet and none is pending, so the query is sent again.
+    If mintSpectrumNo = -1 Then
+      If gflagUSBSend = False Then
+        If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
+          MFMSendString(Chr(2) & stringStatus & Format(Checksum(stringStatus), "000") & Chr(3))
+          gflagUSBSend = True
+        End If
+      End If
+      Exit Sub
+    End If
 
 
     If mintCount > 0 Then
@@ -132,7 +145,7 @@ Friend Class clsMFMStorageFetch
       End If
 
       'clear the Storage of the mfm3000 to save the mesurements on the harddrive
-      If mflagReceiveFinished = True And gflagUSBSend = False Then
+      If mflagReceiveFinished = True And mflagReceiveCompleted = False And gflagUSBSend = False Then
         strStringSend = ":SYST:ERASE;" 'clear the storage
         If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
           MFMSendString(Chr(2) & strStringSend & Format(Checksum(strStringSend), "000") & Chr(3))
