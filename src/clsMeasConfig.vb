@@ -238,8 +238,8 @@ Class clsMeasConfig
     ''' <summary>
     ''' Replaces the whole table. It deletes every row, then inserts one row for each entry 1 to 100
     ''' whose Name is not empty; Len of Nothing is 0, so unset entries are skipped. The delete and
-    ''' each insert are separate commands with no transaction. If an insert fails, the table keeps
-    ''' only the rows inserted before it, the error is logged and False is returned.
+    ''' the inserts run in one transaction. If an insert fails, the transaction is rolled back so the
+    ''' table keeps its previous rows, the error is logged and False is returned.
     ''' </summary>
     Friend Function DBUpdate() As Boolean
 
@@ -250,12 +250,15 @@ Class clsMeasConfig
 
         Dim drData As SqlClient.SqlDataReader = Nothing
         Dim intCnt As Integer = 0
+        Dim txDb As SqlClient.SqlTransaction = Nothing
 
         Try
 
             cmdDb.Connection = cnDb
             cmdDb.Connection.ConnectionString = gstrDBConnection
             cmdDb.Connection.Open()
+            txDb = cnDb.BeginTransaction()
+            cmdDb.Transaction = txDb
 
             strSQL = "USE " & gstructConfig.DatabaseName & " "
             strSQL = strSQL & "DELETE FROM tblMeasConfig;"
@@ -263,9 +266,6 @@ Class clsMeasConfig
 
             cmdDb.CommandText = strSQL
             cmdDb.ExecuteNonQuery()
-
-            cnDb.Close()
-            cmdDb.Connection.Open()
 
             For intCnt = 1 To 100
                 If Len(mstrName(intCnt)) > 0 Then
@@ -310,11 +310,20 @@ Class clsMeasConfig
                 End If
             Next intCnt
 
+            txDb.Commit()
+
             DBUpdate = True
 
         Catch exApp As Exception
 
             ErrorLogWrite(mstrMETHODNAME, exApp.Source & ": " & exApp.GetType.ToString & "/" & exApp.Message)
+
+            If txDb IsNot Nothing Then
+                Try
+                    txDb.Rollback()
+                Catch
+                End Try
+            End If
 
             DBUpdate = False
 
