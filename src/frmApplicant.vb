@@ -189,6 +189,14 @@ Friend Class frmApplicant
         'refresh the class with the changes:
         MFMAccess.ApplicantAllRead()
 
+        'refresh the combo box and display the first entry (0=new entry or # of entry):
+        cbxApplicant.Items.Clear()
+        cbxApplicant.Items.Add("New Applicant")
+        For intAppl As Integer = 1 To gclsApplicant.ItemCount
+            cbxApplicant.Items.Add(gclsApplicant.IDNo(intAppl).ToString + " " + gclsApplicant.CompanyName(intAppl) + " " + gclsApplicant.Department(intAppl))
+        Next intAppl
+        cbxApplicant.SelectedIndex = If(gclsApplicant.ItemCount > 0, 1, 0)
+
     End Sub
 
     '-----------------------------------------------------------------------------------------------------------
