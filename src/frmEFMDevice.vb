@@ -33,21 +33,29 @@ Friend Class frmEFMDevice
     'Save data and close dialog box
     '***********************************************************************************************
     Private Sub btnSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSave.Click
+        Const cstrProcName As String = "frmEFMDevice_btnSave_Click"
         Me.Cursor = Cursors.WaitCursor
+        Try
 
-        ' Update global variables
-        gstrSerialDevice = Me.cbxCommPort.Text
-        ' The baud list holds only whole-number strings, so any selected entry converts with CInt.
-        ' Both globals must be set before the write below reads them.
-        gintSerialBaudRate = CInt(Me.cbxBaudRate.Text)
+            ' Update global variables
+            gstrSerialDevice = Me.cbxCommPort.Text
+            ' The baud list holds only whole-number strings, so any selected entry converts with CInt.
+            ' Both globals must be set before the write below reads them.
+            gintSerialBaudRate = CInt(Me.cbxBaudRate.Text)
 
-        ' Write serial device to the registry (global variables are used)
-        Call WriteSerialDeviceToRegistry()
+            ' Write serial device to the registry (global variables are used)
+            Call WriteSerialDeviceToRegistry()
 
-        ' Show message
-        System.Windows.Forms.MessageBox.Show("Saved!", "MFM 3000 Software", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+            ' Show message
+            System.Windows.Forms.MessageBox.Show("Saved!", "MFM 3000 Software", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
 
-        Me.Cursor = Cursors.Default
+        Catch exc As Exception
+            ' Global error handler
+            Call ErrorLogWrite(cstrProcName, exc.Source & ": " & exc.GetType.ToString & "/" & exc.Message)
+            MessageBox.Show(gstrLge_UnexpectedError & ":" & exc.GetType.ToString & "/" & exc.Message & "/" & cstrProcName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
     End Sub
 
