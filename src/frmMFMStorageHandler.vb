@@ -105,6 +105,7 @@ Friend Class frmMFMStorageHandler
         ' Routine to close the Stored value handler form
 
         gintSavedSpectrumCount(gintCurrentDeviceNo) = 0
+        gintSavedSpectrumCount(0) = 0
         Me.Close()
 
         gfrmMFMStorageHandler = Nothing
