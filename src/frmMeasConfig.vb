@@ -14,6 +14,7 @@ Friend Class frmMeasConfig
     Dim mDataSet As DataSet
     Dim mDataAdapter As SqlDataAdapter
     Dim mDataView As DataView
+    Dim mblnSaved As Boolean
 
     Friend Sub New()
         MyBase.New()
@@ -295,47 +296,51 @@ Friend Class frmMeasConfig
             ' it.
             ReadDataGrid()
 
+            'Mitt meddelande sparat!
+            If mblnSaved Then
+                MessageBox.Show("Saved!", "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+
         Catch excep As Exception
             MessageBox.Show(excep.Source & ": " & excep.Message)
             ErrorLogWrite(gstrModuleName, PROC_NAME & ": " & excep.Source & ": " & excep.Message)
         Finally
-            'Mitt meddelande sparat!
-            MessageBox.Show("Saved!", "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Cursor = Cursors.Default
         End Try
     End Sub
     ''' <summary>
-    ''' Copies gclsMeasConfig slots 1 to 100 into the grid. Grid row 0 corresponds to slot 1.
+    ''' Copies gclsMeasConfig slots 1 to 100 into the grid. Empty slots are skipped, so grid rows are packed.
     ''' </summary>
     Private Sub FillDataGrid()
         Const PROC_NAME As String = "frmMeasConfig_FillDataGrid"
         Dim intRow As Integer
+        Dim intGridRow As Integer
         Try
             '================================================================================================================================================================
             'FULFYLL  GRID
             '================================================================================================================================================================
             DataGridViewMeasConfig.Rows.Clear()
 
-            ' Rows.Add appends, while the cells are addressed by intRow. Rows line up only when
-            ' the non-empty slots run from 1 upward with no gaps.
+            ' Rows.Add appends and returns the new row index, which addresses the cells, so
+            ' gaps between non-empty slots are skipped.
             For intRow = 0 To 99
                 ' Len of Nothing is 0, so empty and unset slots add no row.
                 If Len(gclsMeasConfig(intRow + 1)) > 0 Then
-                    DataGridViewMeasConfig.Rows.Add()
-                    DataGridViewMeasConfig.Item(0, intRow).Value = gclsMeasConfig(intRow + 1)
-                    DataGridViewMeasConfig.Item(1, intRow).Value = gclsMeasConfig.StartMethod(intRow + 1)
+                    intGridRow = DataGridViewMeasConfig.Rows.Add()
+                    DataGridViewMeasConfig.Item(0, intGridRow).Value = gclsMeasConfig(intRow + 1)
+                    DataGridViewMeasConfig.Item(1, intGridRow).Value = gclsMeasConfig.StartMethod(intRow + 1)
                     ' Stored as text in the same pattern as the column format. ReadDataGrid turns
                     ' it back into a date with CDate.
-                    DataGridViewMeasConfig.Item(2, intRow).Value = Format(gclsMeasConfig.StartDate(intRow + 1), "yyyy-MM-dd HH:mm")
-                    DataGridViewMeasConfig.Item(3, intRow).Value = Format(gclsMeasConfig.StopDate(intRow + 1), "yyyy-MM-dd HH:mm")
-                    DataGridViewMeasConfig.Item(4, intRow).Value = Format(gclsMeasConfig.MeasInterval(intRow + 1), "0")
-                    DataGridViewMeasConfig.Item(5, intRow).Value = Format(gclsMeasConfig.BurstLength(intRow + 1), "0")
-                    DataGridViewMeasConfig.Item(6, intRow).Value = Format(gclsMeasConfig.SpectrumInterval(intRow + 1), "0")
-                    DataGridViewMeasConfig.Item(7, intRow).Value = Format(gclsMeasConfig.WaveInterval(intRow + 1), "0")
+                    DataGridViewMeasConfig.Item(2, intGridRow).Value = Format(gclsMeasConfig.StartDate(intRow + 1), "yyyy-MM-dd HH:mm")
+                    DataGridViewMeasConfig.Item(3, intGridRow).Value = Format(gclsMeasConfig.StopDate(intRow + 1), "yyyy-MM-dd HH:mm")
+                    DataGridViewMeasConfig.Item(4, intGridRow).Value = Format(gclsMeasConfig.MeasInterval(intRow + 1), "0")
+                    DataGridViewMeasConfig.Item(5, intGridRow).Value = Format(gclsMeasConfig.BurstLength(intRow + 1), "0")
+                    DataGridViewMeasConfig.Item(6, intGridRow).Value = Format(gclsMeasConfig.SpectrumInterval(intRow + 1), "0")
+                    DataGridViewMeasConfig.Item(7, intGridRow).Value = Format(gclsMeasConfig.WaveInterval(intRow + 1), "0")
                     ' Format with "0" rounds to a whole number, e.g. 49.6 is shown as "50". That
                     ' text is what ReadDataGrid writes back.
-                    DataGridViewMeasConfig.Item(8, intRow).Value = Format(gclsMeasConfig.UpperFreq(intRow + 1), "0")
-                    DataGridViewMeasConfig.Item(9, intRow).Value = Format(gclsMeasConfig.LowerFreq(intRow + 1), "0")
+                    DataGridViewMeasConfig.Item(8, intGridRow).Value = Format(gclsMeasConfig.UpperFreq(intRow + 1), "0")
+                    DataGridViewMeasConfig.Item(9, intGridRow).Value = Format(gclsMeasConfig.LowerFreq(intRow + 1), "0")
                 End If
             Next intRow
 
@@ -357,12 +362,16 @@ Friend Class frmMeasConfig
         'Indicates whether a particular field is updateable in a joined view from more than one table.
         'Pending impact on results of database procedure stored procedure
         Const PROC_NAME As String = "frmMeasConfig_ReadDataGrid"
+        mblnSaved = False
         Try
             Dim intRow As Integer
+            For intRow = 1 To 100
+                gclsMeasConfig(intRow) = ""
+            Next intRow
             ' Rows.Count includes the new-row placeholder while AllowUserToAddRows is True. Its
             ' empty name cell makes the check below skip it.
             For intRow = 0 To DataGridViewMeasConfig.Rows.Count - 1
-                ' A row with a blank name leaves slot intRow + 1 unchanged in gclsMeasConfig.
+                ' A row with a blank name leaves slot intRow + 1 empty in gclsMeasConfig.
                 If Len(DataGridViewMeasConfig.Item(0, intRow).Value) > 0 Then
                     gclsMeasConfig(intRow + 1) = DataGridViewMeasConfig.Item(0, intRow).Value
                     gclsMeasConfig.StartMethod(intRow + 1) = DataGridViewMeasConfig.Item(1, intRow).Value
@@ -393,7 +402,7 @@ Friend Class frmMeasConfig
             Next intRow
 
             'Spara data i DB
-            gclsMeasConfig.DBUpdate()
+            mblnSaved = gclsMeasConfig.DBUpdate()
 
         Catch excep As Exception
             MessageBox.Show(excep.Source & ": " & excep.Message)
