@@ -89,9 +89,9 @@ Friend Class frmMeasMFM3000ICNIRPReport
             'Set labels and button text
             Me.btnClose.Text = LanguageGlobal.gstrLge_Close
 
-            ' The key is opened for writing. When it is missing it is created, and both paths stay
+            ' The key is opened for reading. When it is missing it is created, and both paths stay
             ' Nothing until a file is chosen.
-            registry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(PelsalixGlobal.gstrRegistryPath, True)
+            registry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(PelsalixGlobal.gstrRegistryPath, False)
             If registry Is Nothing Then
                 registry = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(PelsalixGlobal.gstrRegistryPath)
             Else
@@ -297,11 +297,11 @@ Friend Class frmMeasMFM3000ICNIRPReport
             doc.Range.Replace(mstrReportReportField, PelsalixGlobal.gclsCurrentMeasurement.Description, False, False)
             doc.Range.Replace(mstrReportMeasOperatorField, PelsalixGlobal.gclsCurrentMeasurement.TestOperator, False, False)
 
-            doc.Range.Replace(mstrReportCompanyNameField, PelsalixGlobal.gclsApplicant.CompanyName(intApplicant), False, False)
-            doc.Range.Replace(mstrReportDepartmentField, PelsalixGlobal.gclsApplicant.Department(intApplicant), False, False)
-            doc.Range.Replace(mstrReportAddressField, PelsalixGlobal.gclsApplicant.Adress(intApplicant), False, False)
-            doc.Range.Replace(mstrReportCityField, PelsalixGlobal.gclsApplicant.City(intApplicant), False, False)
-            doc.Range.Replace(mstrReportCountryField, PelsalixGlobal.gclsApplicant.Country(intApplicant), False, False)
+            doc.Range.Replace(mstrReportCompanyNameField, If(intApplicant <= PelsalixGlobal.gclsApplicant.ItemCount, PelsalixGlobal.gclsApplicant.CompanyName(intApplicant), String.Empty), False, False)
+            doc.Range.Replace(mstrReportDepartmentField, If(intApplicant <= PelsalixGlobal.gclsApplicant.ItemCount, PelsalixGlobal.gclsApplicant.Department(intApplicant), String.Empty), False, False)
+            doc.Range.Replace(mstrReportAddressField, If(intApplicant <= PelsalixGlobal.gclsApplicant.ItemCount, PelsalixGlobal.gclsApplicant.Adress(intApplicant), String.Empty), False, False)
+            doc.Range.Replace(mstrReportCityField, If(intApplicant <= PelsalixGlobal.gclsApplicant.ItemCount, PelsalixGlobal.gclsApplicant.City(intApplicant), String.Empty), False, False)
+            doc.Range.Replace(mstrReportCountryField, If(intApplicant <= PelsalixGlobal.gclsApplicant.ItemCount, PelsalixGlobal.gclsApplicant.Country(intApplicant), String.Empty), False, False)
 
             doc.Range.Replace(mstrReportBrandField, PelsalixGlobal.gclsCurrentMeasurement.MeasObjectBrand, False, False)
             doc.Range.Replace(mstrReportTypeField, PelsalixGlobal.gclsCurrentMeasurement.MeasObjectType, False, False)
@@ -419,7 +419,7 @@ Friend Class frmMeasMFM3000ICNIRPReport
                     oBuilder.Writeln(PelsalixGlobal.gclsCurrentMeasurement.PosDescription(counter))
                     oBuilder.InsertCell()
                     ' An RMS value of -1 is written as "*".
-                    oBuilder.Writeln(PelsalixGlobal.gclsCurrentMeasurement.RMSValue(counter, 1).ToString.Replace("-1", "*"))
+                    oBuilder.Writeln(If(PelsalixGlobal.gclsCurrentMeasurement.RMSValue(counter, 1) = -1, "*", PelsalixGlobal.gclsCurrentMeasurement.RMSValue(counter, 1).ToString))
                     oBuilder.EndRow()
                 End If
             Next
