@@ -77,9 +77,9 @@ Friend Class frmMeasMFM3000NormalReport
             Me.WindowState = FormWindowState.Maximized
             btnClose.Text = gstrLge_Close
 
-            ' The key is opened writable and created if missing. A new key has no values, so both
+            ' The key is opened read-only and created if missing. A new key has no values, so both
             ' paths stay Nothing and the boxes start empty.
-            rkApp = Registry.LocalMachine.OpenSubKey(gstrRegistryPath, True)
+            rkApp = Registry.LocalMachine.OpenSubKey(gstrRegistryPath)
             If rkApp Is Nothing Then
                 rkApp = Registry.LocalMachine.CreateSubKey(gstrRegistryPath)
             Else
@@ -308,20 +308,24 @@ Friend Class frmMeasMFM3000NormalReport
                     ' It must stay open until the Replace returns, because IncludeGraph reads its
                     ' TChart1 size.
                     gfrmSpectrumGraph = New frmSpectrumGraph
-                    gfrmSpectrumGraph.Activate()
-                    gfrmSpectrumGraph.Hide()
+                    Try
+                        gfrmSpectrumGraph.Activate()
+                        gfrmSpectrumGraph.Hide()
 
-                    ' The position and band are set before SetGraphSpectrum is called. Band 1 is
-                    ' the only band used anywhere in this report.
-                    gintCurrentViewPositionNo = lngIndex
-                    gintCurrentViewBandNo = 1
-                    gfrmSpectrumGraph.SetGraphSpectrum()
-                    ' Every position writes to the same relative file name. Each image must
-                    ' therefore be inserted before the next position overwrites the file.
-                    gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
-                    objDoc.Range.Replace(New Regex(mastrTagPostionSpectrum(lngIndex)), AddressOf IncludeGraph, False)
-                    gfrmSpectrumGraph.Close()
-                    gfrmSpectrumGraph = Nothing
+                        ' The position and band are set before SetGraphSpectrum is called. Band 1 is
+                        ' the only band used anywhere in this report.
+                        gintCurrentViewPositionNo = lngIndex
+                        gintCurrentViewBandNo = 1
+                        gfrmSpectrumGraph.SetGraphSpectrum()
+                        ' Every position writes to the same relative file name. Each image must
+                        ' therefore be inserted before the next position overwrites the file.
+                        gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
+                        objDoc.Range.Replace(New Regex(mastrTagPostionSpectrum(lngIndex)), AddressOf IncludeGraph, False)
+                    Finally
+                        gfrmSpectrumGraph.Close()
+                        gfrmSpectrumGraph.Dispose()
+                        gfrmSpectrumGraph = Nothing
+                    End Try
                 End If
 
             Next lngIndex
