@@ -144,7 +144,7 @@ Friend Class frmMeasMFM3000Search
         Dim strModuleName As String = "frmMeasMFM3000Search_MeasurementRead"
         Dim objOleDbCommand As New OleDb.OleDbCommand
         Dim objOleDbConnection As New OleDb.OleDbConnection
-        Dim objOleDbDataReader As OleDb.OleDbDataReader
+        Dim objOleDbDataReader As OleDb.OleDbDataReader = Nothing
         Dim strSQL As String
         Dim intCount As Integer
 
@@ -259,6 +259,10 @@ Friend Class frmMeasMFM3000Search
             Call ErrorLogWrite(strModuleName, excError.Source & ": " & excError.GetType.ToString & "/" & excError.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & excError.GetType.ToString & "/" & excError.Message _
             & "/" & strModuleName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If objOleDbDataReader IsNot Nothing Then objOleDbDataReader.Close()
+            objOleDbConnection.Close()
+            objOleDbCommand.Dispose()
         End Try
 
         ' Reset status notifier
@@ -297,6 +301,7 @@ Friend Class frmMeasMFM3000Search
         Dim strValue As String
         Dim intLength As Integer
         Dim intCount As Integer
+        Dim intWidth As Integer = 5
         Dim strModuleName As String = "frmMeasMFM3000Search_UpdateDataGrid"
 
         Try
@@ -304,18 +309,22 @@ Friend Class frmMeasMFM3000Search
             Me.dgridMeasurement.Rows.Clear()
             Me.dgridMeasurement.Refresh()
 
+            For intCount = 1 To 8500
+                intWidth = Math.Max(intWidth, Len((mlngMiddleMeasNo(intCount)).ToString) + 1)
+            Next intCount
+
             'Update dgridMeasurement with the found measurements
             For intCount = 1 To 8500
                 ' Empty slots hold 0 after the clearing in MeasurementSearchRead, so only real
                 ' hits become rows.
                 If (mlngMiddleMeasNo(intCount) > 0) Then
                     'Fill up the field "MeasNo"
-                    strValue = Space(5)
+                    strValue = Space(intWidth)
                     intLength = Len((mlngMiddleMeasNo(intCount)).ToString)
-                    ' Right-aligns the number in five characters so the text sort of column 0
+                    ' Right-aligns the number in at least five characters so the text sort of column 0
                     ' follows numeric order. For example, 42 has length 2, so it is written from
                     ' position 3 and gives "  42 ", which sorts before " 123 ".
-                    Mid(strValue, (5 - intLength)) = (mlngMiddleMeasNo(intCount)).ToString
+                    Mid(strValue, (intWidth - intLength)) = (mlngMiddleMeasNo(intCount)).ToString
 
                     'Add the Measurement to the datagrid
                     Me.dgridMeasurement.Rows.Add(New String() {strValue, mstrMiddleDescription(intCount), _
