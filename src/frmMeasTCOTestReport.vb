@@ -300,8 +300,8 @@ Friend Class frmMeasTCOTestReport
             If objRegTCKey Is Nothing Then
                 objRegTCKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(gstrRegistryPath)
             End If
-            objRegTCKey.SetValue("ReportTemplateFile", strReportTemplateFile)
-            objRegTCKey.SetValue("ReportFile", strReportFile)
+            If strReportTemplateFile IsNot Nothing Then objRegTCKey.SetValue("ReportTemplateFile", strReportTemplateFile)
+            If strReportFile IsNot Nothing Then objRegTCKey.SetValue("ReportFile", strReportFile)
             objRegTCKey.Close()
 
             'Find registry entries
@@ -949,7 +949,7 @@ Friend Class frmMeasTCOTestReport
                 objBuilder.Writeln((intPosition * 3).ToString)
                 objBuilder.InsertCell()
                 ' A reading of -1 prints as "*", as in the other tables.
-                objBuilder.Writeln(gclsCurrentMeasurement.EPValue(intPosition).ToString.Replace("-1", "*"))
+                objBuilder.Writeln(If(gclsCurrentMeasurement.EPValue(intPosition) = -1, "*", gclsCurrentMeasurement.EPValue(intPosition).ToString))
                 objBuilder.EndRow()
             Next intPosition
 
