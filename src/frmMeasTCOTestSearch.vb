@@ -163,6 +163,8 @@ Partial Friend Class frmMeasTCOTestSearch
 				MessageBox.Show(gstrLge_UnexpectedError & ":" & .GetType.ToString & "/" & .Message & "/" & cstrFunctionName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
 			End With
 			
+		Finally
+			connTemp.Close()
 		End Try
 		
 		' This runs after the Try block, so the cursor is reset after an error too.
@@ -249,9 +251,9 @@ Partial Friend Class frmMeasTCOTestSearch
 						strTemp = Space(5)
 						intLenght = Len(mlngMeasNo(intCounter).ToString)
 						' Right-aligns the number in a five-character text so the text sort of
-						' column 0 follows numeric order. The start position is 5 minus the digit
-						' count, so 42 gives "  42 " and 1234 gives "1234 ".
-						Mid(strTemp, (5 - intLenght)) = mlngMeasNo(intCounter).ToString
+						' column 0 follows numeric order. The number is padded to four characters
+						' and a space is added, so 42 gives "  42 " and 1234 gives "1234 ".
+						strTemp = mlngMeasNo(intCounter).ToString.PadLeft(4) & " "
 						' Brand, type and model are joined with single spaces, so an empty part
 						' leaves a double space.
 						.Rows.Add((strTemp), (mstrDescription(intCounter)), "" & mstrBrandName(intCounter) & " " & mstrObjectType(intCounter) & " " & mstrObjectModel(intCounter))
