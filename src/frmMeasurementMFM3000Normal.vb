@@ -244,8 +244,8 @@ Private Sub btnClose_Click(ByVal eventSender As System.Object, ByVal eventArgs A
         Try
 
             ' RowIndex is 0-based and positions are 1-based. A click on a column header gives
-            ' RowIndex -1, which becomes position 0.
-            gintCurrentViewPositionNo = eventArgs.RowIndex + 1
+            ' RowIndex -1, which is ignored.
+            If eventArgs.RowIndex >= 0 Then gintCurrentViewPositionNo = eventArgs.RowIndex + 1
 
         Catch ex As Exception
             ErrorLogWrite(strRoutineName, ex.Source & ": " & ex.GetType().ToString & "/" & ex.Message)
@@ -532,19 +532,19 @@ Private Sub PrintDocument(ByVal eventSender As System.Object, ByVal eventArgs As
                 'Draw boxes with positions
                 mintPosPrintoutNo = 0
                 ' Page 1 holds at most 23 positions (indexes 0 to 22). After the 23rd the loop
-                ' stops and asks for another page.
+                ' stops and asks for another page if positions remain.
                 Do While mintPosPrintoutNo <= dgridPositions.RowCount - 1
-                    ' An empty cell has Value Nothing, so .ToString throws and the page ends in
-                    ' the Catch below.
-                    PrinterString(grFX, dgridPositions.Rows(mintPosPrintoutNo).Cells(0).Value.ToString, fonText, stbrBrush, 60, y + 30 + (mintPosPrintoutNo * 20), 100, StringAlignment.Near, 1)
+                    ' An empty cell has Value Nothing, which Convert.ToString prints as an
+                    ' empty string.
+                    PrinterString(grFX, Convert.ToString(dgridPositions.Rows(mintPosPrintoutNo).Cells(0).Value), fonText, stbrBrush, 60, y + 30 + (mintPosPrintoutNo * 20), 100, StringAlignment.Near, 1)
 
-                    PrinterString(grFX, dgridPositions.Rows(mintPosPrintoutNo).Cells(1).Value.ToString, fonText, stbrBrush, 100, y + 30 + (mintPosPrintoutNo * 20), 400, StringAlignment.Near, 1)
+                    PrinterString(grFX, Convert.ToString(dgridPositions.Rows(mintPosPrintoutNo).Cells(1).Value), fonText, stbrBrush, 100, y + 30 + (mintPosPrintoutNo * 20), 400, StringAlignment.Near, 1)
 
-                    PrinterString(grFX, dgridPositions.Rows(mintPosPrintoutNo).Cells(2).Value.ToString, fonText, stbrBrush, 550, y + 30 + (mintPosPrintoutNo * 20), 150, StringAlignment.Near, 1)
+                    PrinterString(grFX, Convert.ToString(dgridPositions.Rows(mintPosPrintoutNo).Cells(2).Value), fonText, stbrBrush, 550, y + 30 + (mintPosPrintoutNo * 20), 150, StringAlignment.Near, 1)
 
                     mintPosPrintoutNo = mintPosPrintoutNo + 1
                     If mintPosPrintoutNo > 22 Then
-                        eventArgs.HasMorePages = True
+                        eventArgs.HasMorePages = (mintPosPrintoutNo < dgridPositions.RowCount)
                         Exit Do
                     End If
                 Loop
@@ -573,16 +573,16 @@ Private Sub PrintDocument(ByVal eventSender As System.Object, ByVal eventArgs As
                 ' 80 positions, page 1 prints 0 to 22, page 2 prints 23 to 66, and page 3 prints
                 ' 67 to 79.
                 Do While mintPosPrintoutNo <= dgridPositions.RowCount - 1
-                    PrinterString(grFX, dgridPositions.Rows(mintPosPrintoutNo).Cells(0).Value.ToString, fonText, stbrBrush, 60, y + 30 + ((mintPosPrintoutNo - intPosCountStart) * 20), 100, StringAlignment.Near, 1)
+                    PrinterString(grFX, Convert.ToString(dgridPositions.Rows(mintPosPrintoutNo).Cells(0).Value), fonText, stbrBrush, 60, y + 30 + ((mintPosPrintoutNo - intPosCountStart) * 20), 100, StringAlignment.Near, 1)
 
-                    PrinterString(grFX, dgridPositions.Rows(mintPosPrintoutNo).Cells(1).Value.ToString, fonText, stbrBrush, 100, y + 30 + ((mintPosPrintoutNo - intPosCountStart) * 20), 400, StringAlignment.Near, 1)
+                    PrinterString(grFX, Convert.ToString(dgridPositions.Rows(mintPosPrintoutNo).Cells(1).Value), fonText, stbrBrush, 100, y + 30 + ((mintPosPrintoutNo - intPosCountStart) * 20), 400, StringAlignment.Near, 1)
 
-                    PrinterString(grFX, dgridPositions.Rows(mintPosPrintoutNo).Cells(2).Value.ToString, fonText, stbrBrush, 550, y + 30 + ((mintPosPrintoutNo - intPosCountStart) * 20), 150, StringAlignment.Near, 1)
+                    PrinterString(grFX, Convert.ToString(dgridPositions.Rows(mintPosPrintoutNo).Cells(2).Value), fonText, stbrBrush, 550, y + 30 + ((mintPosPrintoutNo - intPosCountStart) * 20), 150, StringAlignment.Near, 1)
 
 
                     mintPosPrintoutNo = mintPosPrintoutNo + 1
                     If mintPosPrintoutNo - intPosCountStart > 43 Then
-                        eventArgs.HasMorePages = True
+                        eventArgs.HasMorePages = (mintPosPrintoutNo < dgridPositions.RowCount)
                         Exit Do
                     End If
                 Loop
@@ -594,6 +594,12 @@ Private Sub PrintDocument(ByVal eventSender As System.Object, ByVal eventArgs As
             ErrorLogWrite(strRoutineName, ex.Source & ": " & ex.GetType().ToString & "/" & ex.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & ex.GetType().ToString & "/" & ex.Message & "/" & strRoutineName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
+        Finally
+            fonHeading.Dispose()
+            fonHeading1.Dispose()
+            fonText.Dispose()
+            stbrBrush.Dispose()
+            penBoxPen.Dispose()
         End Try
 
     End Sub
@@ -683,7 +689,7 @@ Private Sub PrintDocument(ByVal eventSender As System.Object, ByVal eventArgs As
 
             gfrmMFMStorageHandler = New frmMFMStorageHandler
             ' Modal: this form waits until the storage dialog is closed.
-            frmMFMStorageHandler.ShowDialog()
+            gfrmMFMStorageHandler.ShowDialog()
 
         Catch ex As Exception
             MessageBox.Show(ex.Source & ": " & ex.Message)
