@@ -347,9 +347,8 @@ Partial Friend Class frmMeasurementTCOTest
                     intCount = 3
                     If FT_RxQ_Bytes > 0 Then
                         Dim strText As String
-                        ' The string is sized one character beyond the queued byte count. Trim
-                        ' below removes that spare space, along with any spaces at either end of
-                        ' the received text.
+                        ' The string is sized one character beyond the queued byte count. Left
+                        ' below keeps only the bytes returned.
                         strText = Space(FT_RxQ_Bytes + 1)
 
                         FT_Status = FT_Read_String(gintUSBHandle(intModuleNo), strText, FT_RxQ_Bytes, lngBytesReturned)
@@ -358,14 +357,14 @@ Partial Friend Class frmMeasurementTCOTest
                             intCount = 5
 
                             'Format and store the received string.
-                            gstrReceiveBuffer = gstrReceiveBuffer & Trim(strText)
+                            gstrReceiveBuffer = gstrReceiveBuffer & Microsoft.VisualBasic.Left(strText, lngBytesReturned)
 
                             If gflagCommLogging = True Then
                                 USBCommGlobal.CommLogWrite("Receive USB " & intModuleNo.ToString & ": " & strText)
                             End If
 
                             STX_pos = InStr(gstrReceiveBuffer, Chr(2), CompareMethod.Binary)
-                            ETX_pos = InStr(gstrReceiveBuffer, Chr(3), CompareMethod.Binary)
+                            ETX_pos = InStr(STX_pos + 1, gstrReceiveBuffer, Chr(3), CompareMethod.Binary)
 
                             ' These flags are reset on every successful read, so they reflect only
                             ' this call's data. Anything polling them has to check before the next
@@ -418,6 +417,7 @@ Partial Friend Class frmMeasurementTCOTest
 
                         Else
                             ErrorLogWrite(PROC_NAME, "FT_Read_String error " & FT_Status.ToString)
+                            CloseUSBDevice(intModuleNo)
                             ' Zeroing the handle makes every later call skip this module until it
                             ' is reopened.
                             gintUSBHandle(intModuleNo) = 0 'Invalid handle
@@ -432,10 +432,12 @@ Partial Friend Class frmMeasurementTCOTest
                     End If
                 Else
                     ErrorLogWrite(PROC_NAME, "FT_GetQueueStatus error " & FT_Status.ToString)
+                    CloseUSBDevice(intModuleNo)
                     gintUSBHandle(intModuleNo) = 0 'Invalid handle
                 End If
             End If
         Catch Excep As Exception
+            gstrReceiveBuffer = Nothing
             ErrorLogWrite(PROC_NAME, Excep.Source & ": " & Excep.GetType.ToString & "/" & Excep.Message & " #" & intCount.ToString)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & Excep.GetType.ToString & "/" & Excep.Message & "/" & PROC_NAME, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
