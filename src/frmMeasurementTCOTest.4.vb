@@ -8,10 +8,11 @@ Partial Class frmMeasurementTCOTest
     Dim flagStartEP As Boolean
     Dim flagStartEFM As Boolean
     ''' <summary>
-    ''' Filled by SerialPortEFM_DataReceived and emptied by SerialCommunicationTimer once a frame,
-    ''' Ack or NAck is found.
+    ''' Filled by SerialPortEFM_DataReceived; SerialCommunicationTimer removes a frame, Ack or
+    ''' NAck once found and keeps the text after it.
     ''' </summary>
     Dim strSerialInputBuffer As String
+    Dim objSerialBufferLock As New Object
     Dim bytSerialCommState As Byte
     Dim flagContinueSaving As Boolean 'for info when the user wants to continue saving the results
     ''' <summary>
@@ -154,6 +155,11 @@ Partial Class frmMeasurementTCOTest
             ErrorLogWrite(strWhere, excPr.Source & ": " & excPr.GetType.ToString & "/" & excPr.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & excPr.GetType.ToString & "/" & excPr.Message & "/" & strWhere, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            fontHeading1.Dispose()
+            fontHeading2.Dispose()
+            fontSmall.Dispose()
+            brushColor.Dispose()
+            penColor.Dispose()
 
         End Try
 
@@ -172,6 +178,7 @@ Partial Class frmMeasurementTCOTest
         stfFormat.Alignment = alignment
         strText = strPrint
         grfxPrint.DrawString(strText, fontPrint, brushPrint, fxRectangle, stfFormat)
+        stfFormat.Dispose()
     End Sub
 
     Private Sub btnSingleMeas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSingleMeas.Click
@@ -206,6 +213,7 @@ Partial Class frmMeasurementTCOTest
         Dim intCntrlD As Integer
         Dim intReadingsAverage As Integer
         Dim intAveragingCount As Integer
+        Dim strFrame As String
 
         intAveragingCount = 5
         Try
@@ -224,17 +232,23 @@ Partial Class frmMeasurementTCOTest
                     ' can complete it.
                     If intCntrlA > 0 And intCntrlD > 0 Then
                         'this is a real message
-                        strSerialInputBuffer = Mid(strSerialInputBuffer, intCntrlA + 1, intCntrlD - intCntrlA - 1)
-                        Call ReadEFM200Message(strSerialInputBuffer)
-                        strSerialInputBuffer = Nothing
+                        SyncLock objSerialBufferLock
+                            strFrame = Mid(strSerialInputBuffer, intCntrlA + 1, intCntrlD - intCntrlA - 1)
+                            strSerialInputBuffer = Mid(strSerialInputBuffer, intCntrlD + 1)
+                        End SyncLock
+                        Call ReadEFM200Message(strFrame)
                     ElseIf InStr(strSerialInputBuffer, Chr(6)) > 0 Then
                         'this could be an Ack
                         gflagAck = True
-                        strSerialInputBuffer = Nothing
+                        SyncLock objSerialBufferLock
+                            strSerialInputBuffer = Mid(strSerialInputBuffer, InStr(strSerialInputBuffer, Chr(6)) + 1)
+                        End SyncLock
                     ElseIf InStr(strSerialInputBuffer, Chr(21)) > 0 Then
                         'this could be a NAck
                         gflagNAck = True
-                        strSerialInputBuffer = Nothing
+                        SyncLock objSerialBufferLock
+                            strSerialInputBuffer = Mid(strSerialInputBuffer, InStr(strSerialInputBuffer, Chr(21)) + 1)
+                        End SyncLock
                     End If
                 End If
             End If
@@ -254,7 +268,9 @@ Partial Class frmMeasurementTCOTest
             strData = SerialPortEFM.ReadExisting
             ' Text is only appended here. SerialCommunicationTimer is what consumes and clears the
             ' buffer.
-            strSerialInputBuffer = strSerialInputBuffer & strData
+            SyncLock objSerialBufferLock
+                strSerialInputBuffer = strSerialInputBuffer & strData
+            End SyncLock
         End If
     End Sub
     Private Sub SerialCommOpen()
@@ -472,7 +488,7 @@ Partial Class frmMeasurementTCOTest
             gintCurrentViewBandNo = 0
 
             'select full row if angle (position) was clicked
-            If e.ColumnIndex = 1 Then
+            If e.ColumnIndex = 1 AndAlso e.RowIndex >= 0 Then
                 ' Clicking the angle in column 1 selects the column 2 cell of that row, but the
                 ' band stays 0.
                 dgridMFMResults.Rows(e.RowIndex).Cells(2).Selected = True
