@@ -561,7 +561,6 @@ Partial Friend Class frmMeasurementTCOTest
         ' The order per tick is: read inputs, evaluate buttons, drive the motor, then set the
         ' lights from the new state.
         Const cstrCalledFrm As String = "frmMeasurementTCOTest_tmrUSB_4761_Tick"
-        Dim bflambda As Boolean = False
         Dim bResult As Boolean
         ' The counter toggles flagFlashOn every 25 ticks, so a full on and off cycle takes 50
         ' ticks.
@@ -569,7 +568,7 @@ Partial Friend Class frmMeasurementTCOTest
         Static intFlashCount As Integer
         Static flagFlashOn As Boolean
 
-        If bflambda And gclsUSB4761Module.DeviceInitiated Then
+        If gclsUSB4761Module.DeviceInitiated Then
             gclsUSB4761Module.ReadInputs(0)
             'get the status of the buttons
             Sub7_Green_Button_Evaluation()
