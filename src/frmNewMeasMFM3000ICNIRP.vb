@@ -52,8 +52,8 @@ Friend Class frmNewMeasMFM3000ICNIRP
 			gclsCurrentMeasurement.MeasDate = Now ' from PC clock
 			' gclsApplicant is 1-based while the combo is 0-based. Load fills the combo in
 			' applicant order, so combo index 0 maps to applicant 1. With nothing selected,
-			' SelectedIndex is -1 and the lookup uses index 0.
-			gclsCurrentMeasurement.ApplicantNo = gclsApplicant(cbxApplicant.SelectedIndex + 1) ' this is IDNo in DB
+			' SelectedIndex is -1 and the measurement gets no applicant (0).
+			gclsCurrentMeasurement.ApplicantNo = If(cbxApplicant.SelectedIndex < 0, 0, gclsApplicant(cbxApplicant.SelectedIndex + 1)) ' this is IDNo in DB
 			
 			gclsCurrentMeasurement.Description = tbxDescription.Text
 			' The default indexer of the measurement takes the three object location lines.
