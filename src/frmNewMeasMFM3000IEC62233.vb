@@ -58,8 +58,8 @@ Friend Class frmNewMeasMFM3000IEC62233
 			' The measurement date is the time of saving, not the time the form opened.
 			gclsCurrentMeasurement.MeasDate = Now
 			' Applicants fill the combo in order from 1, so combo index i maps to applicant i
-			' + 1. With no selection, SelectedIndex is -1 and index 0 is read.
-			gclsCurrentMeasurement.ApplicantNo = gclsApplicant(cbxApplicant.SelectedIndex + 1)
+			' + 1. With no selection, SelectedIndex is -1 and the measurement gets no applicant (0).
+			gclsCurrentMeasurement.ApplicantNo = If(cbxApplicant.SelectedIndex < 0, 0, gclsApplicant(cbxApplicant.SelectedIndex + 1))
 			gclsCurrentMeasurement.Description = tbxDescription.Text
 			gclsCurrentMeasurement.MeasObjectBrand = tbxMeasObjectBrand.Text
 			gclsCurrentMeasurement.MeasObjectType = tbxMeasObjectType.Text
