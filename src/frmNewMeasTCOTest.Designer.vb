@@ -344,7 +344,7 @@ Partial Class frmNewMeasTCOTest
         '
         'frmNewMeasTCOTest
         '
-        Me.AcceptButton = Me.btnClose
+        Me.AcceptButton = Me.btnSave
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(510, 445)
