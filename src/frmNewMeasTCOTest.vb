@@ -48,8 +48,8 @@ Friend Class frmNewMeasTCOTest
         'Get data on current measurement
         gclsCurrentMeasurement.IDNo = 0
         ' The applicant list is 1-based: the combo is filled from 1 to ItemCount, so combo index 0
-        ' is applicant 1.
-        gclsCurrentMeasurement.ApplicantNo = gclsApplicant(cbxApplicant.SelectedIndex + 1)
+        ' is applicant 1. With nothing selected, the measurement gets no applicant (0).
+        gclsCurrentMeasurement.ApplicantNo = If(cbxApplicant.SelectedIndex < 0, 0, gclsApplicant(cbxApplicant.SelectedIndex + 1))
 
         ' The date is taken at save time, not when the form was opened.
         gclsCurrentMeasurement.MeasDate = Now()
