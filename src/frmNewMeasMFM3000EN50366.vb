@@ -61,8 +61,8 @@ Friend Class frmNewMeasMFM3000EN50366
             gclsCurrentMeasurement.MeasDate = Now()
             ' SelectedIndex is zero-based, while gclsApplicant items are numbered from 1 and fill
             ' the combo box in the same order, so the third entry (index 2) maps to Item(3). With
-            ' nothing selected, SelectedIndex is -1 and this asks for Item(0).
-            gclsCurrentMeasurement.ApplicantNo = gclsApplicant.IDNo(cbxApplicant.SelectedIndex + 1)
+            ' nothing selected, SelectedIndex is -1 and the measurement gets no applicant (0).
+            gclsCurrentMeasurement.ApplicantNo = If(cbxApplicant.SelectedIndex < 0, 0, gclsApplicant.IDNo(cbxApplicant.SelectedIndex + 1))
             gclsCurrentMeasurement.Description = tbxDescription.Text
             gclsCurrentMeasurement.MeasObjectBrand = tbxMeasObjectBrand.Text
             gclsCurrentMeasurement.MeasObjectType = tbxMeasObjectType.Text

@@ -55,8 +55,8 @@ Friend Class frmNewMeasMFM3000Normal
             gclsCurrentMeasurement.MeasDate = Now
             ' Load adds the applicants in order from 1, so combo entry k is applicant k+1, e.g.
             ' the third entry (SelectedIndex 2) maps to gclsApplicant(3). With nothing selected,
-            ' SelectedIndex is -1 and the index becomes 0.
-            gclsCurrentMeasurement.ApplicantNo = gclsApplicant(cbxApplicant.SelectedIndex + 1)
+            ' SelectedIndex is -1 and the measurement gets no applicant (0).
+            gclsCurrentMeasurement.ApplicantNo = If(cbxApplicant.SelectedIndex < 0, 0, gclsApplicant(cbxApplicant.SelectedIndex + 1))
 
             'Description of Measurement
             gclsCurrentMeasurement.Description = tbxDescription.Text
