@@ -835,13 +835,13 @@ Module MFM3000SWGlobal
                         If FT_Status = FT_OK Then
                             lintStpPos = 5
                             'Response from MFM instrument
-                            gstrMessageReceived = gstrMessageReceived & Trim(lstrSendDummy)  'Concatinate current received buffer (if something from before is unprocessed)
+                            gstrMessageReceived = gstrMessageReceived & Left(lstrSendDummy, llngLength)  'Concatinate current received buffer (if something from before is unprocessed)
                             If gflagCommLogging = True Then
                                 CommLogWrite("Receive: " & lstrSendDummy)
                             End If
 
                             Dim STXPos As Integer = InStr(gstrMessageReceived, gcControlSTX)
-                            Dim ETXPos As Integer = InStr(gstrMessageReceived, gcControlETX)
+                            Dim ETXPos As Integer = InStr(STXPos + 1, gstrMessageReceived, gcControlETX)
 
                             ' These flags are cleared on every received chunk, so each one
                             ' reflects only the latest reply. A chunk with no complete frame and
@@ -851,9 +851,8 @@ Module MFM3000SWGlobal
                             gflagNAck = False
                             gflagBusy = False
 
-                            ' Only the first STX and the first ETX are used. If an ETX from an
-                            ' earlier fragment comes before the STX, no frame is taken and the
-                            ' control-byte checks run instead.
+                            ' Only the first STX and the first ETX after it are used. Without
+                            ' both, the control-byte checks run instead.
                             If STXPos > 0 And ETXPos > STXPos Then
                                 'If a message including STX and ETX is found
                                 lnum = CByte(Mid(gstrMessageReceived, ETXPos - 3, 3))    'Read the checksum
@@ -910,6 +909,7 @@ Module MFM3000SWGlobal
             End If
 
         Catch ex As Exception
+            gstrMessageReceived = Nothing
             ErrorLogWrite(lcstrThisProc, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message & " #" & lintStpPos.ToString)
             MessageBox.Show(LanguageGlobal.gstrLge_UnexpectedError & ":" & ex.GetType.ToString & "/" & ex.Message & "/" & lcstrThisProc, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

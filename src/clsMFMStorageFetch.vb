@@ -230,7 +230,7 @@ Friend Class clsMFMStorageFetch
 
 
       intStep = 5
-      pstrStringRec = Trim(pstrStringRec)
+      pstrStringRec = Left(pstrStringRec, lngBytesRead)
 
       ' Chunks add up across timer ticks until both STX and ETX have arrived.
       mstrUSBRec = mstrUSBRec & pstrStringRec
@@ -238,7 +238,7 @@ Friend Class clsMFMStorageFetch
       If gflagCommLogging Then CommLogWrite("Receive: " & mstrUSBRec)
 
       STXpos = InStr(mstrUSBRec, Chr(2), CompareMethod.Binary)
-      ETXpos = InStr(mstrUSBRec, Chr(3), CompareMethod.Binary)
+      ETXpos = InStr(STXpos + 1, mstrUSBRec, Chr(3), CompareMethod.Binary)
 
 
       ' The reply flags are reset on every received chunk, so each one holds only for the latest
@@ -289,6 +289,7 @@ Friend Class clsMFMStorageFetch
 
     Catch exc As Exception
 
+      mstrUSBRec = Nothing
       ErrorLogWrite(cProcedure, exc.Source & ": " & exc.GetType.ToString & "/" & exc.Message & " #" & intStep.ToString)
 
       MessageBox.Show(LanguageGlobal.gstrLge_UnexpectedError & ":" & exc.GetType.ToString & "/" & exc.Message & "/" & cProcedure, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
