@@ -272,8 +272,8 @@ Partial Friend Class frmMeasMFM3000EN50366Report
 
             ' Writes to HKLM, so the process needs write access there. Otherwise the exception is
             ' caught below and no report is made.
-            Reg.SetValue("ReportTemplateFile", ReportTemplateFile)
-            Reg.SetValue("ReportFile", ReportFile)
+            If ReportTemplateFile IsNot Nothing Then Reg.SetValue("ReportTemplateFile", ReportTemplateFile)
+            If ReportFile IsNot Nothing Then Reg.SetValue("ReportFile", ReportFile)
 
             Reg.Close()
 
@@ -449,7 +449,7 @@ Partial Friend Class frmMeasMFM3000EN50366Report
                     builder.Writeln(gclsCurrentMeasurement.PosDescription(intNo))
                     builder.InsertCell()
                     ' An RMS value of -1 is printed as "*".
-                    builder.Writeln(gclsCurrentMeasurement.RMSValue(intNo, 1).ToString.Replace("-1", "*"))
+                    builder.Writeln(If(gclsCurrentMeasurement.RMSValue(intNo, 1) = -1, "*", gclsCurrentMeasurement.RMSValue(intNo, 1).ToString))
                     builder.EndRow()
                 End If
 

@@ -256,8 +256,8 @@ Friend Class frmMeasMFM3000ICNIRPReport
             'Save current file name for later
             registry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(PelsalixGlobal.gstrRegistryPath, True)
             If registry Is Nothing Then registry = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(PelsalixGlobal.gstrRegistryPath)
-            registry.SetValue("ReportTemplateFile", mstrTemplateFileName)
-            registry.SetValue("ReportFile", mstrReportFileName)
+            If mstrTemplateFileName IsNot Nothing Then registry.SetValue("ReportTemplateFile", mstrTemplateFileName)
+            If mstrReportFileName IsNot Nothing Then registry.SetValue("ReportFile", mstrReportFileName)
             registry.Close()
 
             ' This reads back the values just written, so the report is built from what the

@@ -116,7 +116,7 @@ Friend Class frmMeasMFM3000IEC62233Report
 
             btnClose.Text = LanguageGlobal.gstrLge_Close 'CloseButton
             'Read data from registery
-            RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(gstrRegistryPath, True)
+            RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(gstrRegistryPath)
             If RegKey Is Nothing Then
                 'create the path in the registery
                 RegKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(gstrRegistryPath)
@@ -283,8 +283,8 @@ Friend Class frmMeasMFM3000IEC62233Report
             End If
             ' These values are under LocalMachine, so the write needs rights to that hive. A
             ' failure here goes to the Catch block before any document is touched.
-            RegKey.SetValue("ReportTemplateFile", strTemplateFileName)
-            RegKey.SetValue("ReportFile", strReportFileName)
+            If strTemplateFileName IsNot Nothing Then RegKey.SetValue("ReportTemplateFile", strTemplateFileName)
+            If strReportFileName IsNot Nothing Then RegKey.SetValue("ReportFile", strReportFileName)
             RegKey.Close()
             'reload of last states from registry
             RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(gstrRegistryPath, True)
@@ -453,9 +453,8 @@ Friend Class frmMeasMFM3000IEC62233Report
                     builder.Writeln(gclsCurrentMeasurement.PosDescription(PosNo))
 
                     builder.InsertCell()
-                    ' A value of -1 is written as "*". The text replace acts on every "-1" in the
-                    ' formatted number.
-                    builder.Writeln(gclsCurrentMeasurement.RMSValue(PosNo, 1).ToString.Replace("-1", "*"))
+                    ' A value of -1 is written as "*".
+                    builder.Writeln(If(gclsCurrentMeasurement.RMSValue(PosNo, 1) = -1, "*", gclsCurrentMeasurement.RMSValue(PosNo, 1).ToString))
                     builder.EndRow()
                 End If
             Next PosNo

@@ -211,8 +211,8 @@ Friend Class frmMeasMFM3000NormalReport
                 rkApp = Registry.LocalMachine.CreateSubKey(gstrRegistryPath)
             End If
             ' The chosen paths are stored so the next load of this dialog fills them in again.
-            rkApp.SetValue("ReportTemplateFile", mstrTemplate)
-            rkApp.SetValue("ReportFile", mstrReport)
+            If mstrTemplate IsNot Nothing Then rkApp.SetValue("ReportTemplateFile", mstrTemplate)
+            If mstrReport IsNot Nothing Then rkApp.SetValue("ReportFile", mstrReport)
             rkApp.Close()
 
 
@@ -407,7 +407,7 @@ Friend Class frmMeasMFM3000NormalReport
                     objNewDocBuilder.InsertCell()
                     ' An RMS value of -1 is printed as "*". The cell text is, for example, "12.3
                     ' (5Hz - 2kHz)".
-                    objNewDocBuilder.Writeln(gclsCurrentMeasurement.RMSValue(lngPositionIndex, 1).ToString.Replace("-1", "*") & " (" & LowFreq & " - " & HighFreq & ")")
+                    objNewDocBuilder.Writeln(If(gclsCurrentMeasurement.RMSValue(lngPositionIndex, 1) = -1, "*", gclsCurrentMeasurement.RMSValue(lngPositionIndex, 1).ToString) & " (" & LowFreq & " - " & HighFreq & ")")
 
                     objNewDocBuilder.EndRow()
                 End If
