@@ -370,25 +370,29 @@ Partial Friend Class frmMeasMFM3000EN50366Report
 
                     ' create spectrum form
                     gfrmSpectrumGraph = New frmSpectrumGraph
+                    Try
 
-                    ' set position to view
-                    gfrmSpectrumGraph.Activate()
-                    gfrmSpectrumGraph.Hide()
+                        ' set position to view
+                        gfrmSpectrumGraph.Activate()
+                        gfrmSpectrumGraph.Hide()
 
-                    ' These globals select what SetGraphSpectrum draws. They must be set before
-                    ' the call, and only band 1 is charted.
-                    gintCurrentViewPositionNo = intNo
-                    gintCurrentViewBandNo = 1
-                    gfrmSpectrumGraph.SetGraphSpectrum()
+                        ' These globals select what SetGraphSpectrum draws. They must be set before
+                        ' the call, and only band 1 is charted.
+                        gintCurrentViewPositionNo = intNo
+                        gintCurrentViewBandNo = 1
+                        gfrmSpectrumGraph.SetGraphSpectrum()
 
-                    ' The chart goes to a relative file name in the current directory, and
-                    ' IncludePositionSpectrumEvaluator reads back the same name. Each position
-                    ' overwrites the previous image, so the replace must follow straight after.
-                    gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
-                    clsWord.Range.Replace(New Regex(PositionSpectrums(intNo)), AddressOf IncludePositionSpectrumEvaluator, False)
+                        ' The chart goes to a relative file name in the current directory, and
+                        ' IncludePositionSpectrumEvaluator reads back the same name. Each position
+                        ' overwrites the previous image, so the replace must follow straight after.
+                        gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
+                        clsWord.Range.Replace(New Regex(PositionSpectrums(intNo)), AddressOf IncludePositionSpectrumEvaluator, False)
 
-                    gfrmSpectrumGraph.Close()
-                    gfrmSpectrumGraph = Nothing
+                    Finally
+                        gfrmSpectrumGraph.Close()
+                        gfrmSpectrumGraph.Dispose()
+                        gfrmSpectrumGraph = Nothing
+                    End Try
                 End If
 
             Next intNo

@@ -347,18 +347,22 @@ Friend Class frmMeasMFM3000ICNIRPReport
                     ' IncludePositionSpectrumEvaluator reads its TChart1 size. It is closed only
                     ' after that.
                     PelsalixGlobal.gfrmSpectrumGraph = New frmSpectrumGraph
-                    PelsalixGlobal.gfrmSpectrumGraph.Activate()
-                    PelsalixGlobal.gfrmSpectrumGraph.Hide()
-                    PelsalixGlobal.gintCurrentViewPositionNo = lngCounter
-                    PelsalixGlobal.gintCurrentViewBandNo = 1
-                    PelsalixGlobal.gfrmSpectrumGraph.SetGraphSpectrum()
-                    ' The image goes to a relative path. The evaluator inserts the same relative
-                    ' path, so both must resolve against the same current directory. Each position
-                    ' overwrites the previous image.
-                    PelsalixGlobal.gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
-                    doc.Range.Replace(New Regex(mastrReportPosSpectrumField(lngCounter)), AddressOf IncludePositionSpectrumEvaluator, False)
-                    PelsalixGlobal.gfrmSpectrumGraph.Close()
-                    PelsalixGlobal.gfrmSpectrumGraph = Nothing
+                    Try
+                        PelsalixGlobal.gfrmSpectrumGraph.Activate()
+                        PelsalixGlobal.gfrmSpectrumGraph.Hide()
+                        PelsalixGlobal.gintCurrentViewPositionNo = lngCounter
+                        PelsalixGlobal.gintCurrentViewBandNo = 1
+                        PelsalixGlobal.gfrmSpectrumGraph.SetGraphSpectrum()
+                        ' The image goes to a relative path. The evaluator inserts the same relative
+                        ' path, so both must resolve against the same current directory. Each position
+                        ' overwrites the previous image.
+                        PelsalixGlobal.gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
+                        doc.Range.Replace(New Regex(mastrReportPosSpectrumField(lngCounter)), AddressOf IncludePositionSpectrumEvaluator, False)
+                    Finally
+                        PelsalixGlobal.gfrmSpectrumGraph.Close()
+                        PelsalixGlobal.gfrmSpectrumGraph.Dispose()
+                        PelsalixGlobal.gfrmSpectrumGraph = Nothing
+                    End Try
                 End If
             Next
 

@@ -372,23 +372,27 @@ Friend Class frmMeasMFM3000IEC62233Report
                     ' A hidden spectrum form is created for each position that has a spectrum tag,
                     ' and it is closed again after its image is placed.
                     gfrmSpectrumGraph = New frmSpectrumGraph
-                    gfrmSpectrumGraph.Activate()
-                    gfrmSpectrumGraph.Hide()
-                    ' The current position and band globals are set before SetGraphSpectrum is
-                    ' called. Keep this order.
-                    gintCurrentViewPositionNo = i
-                    gintCurrentViewBandNo = 1
-                    gfrmSpectrumGraph.SetGraphSpectrum()
-                    'only one time
-                    gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
-                    objMasterDoc.Range.Replace(New System.Text.RegularExpressions.Regex(astrPositionSpectrumTags(i)) _
-                                        , AddressOf frmMeasMFM3000IEC62233Report_IncludePositionSpectrumEvaluator _
-                                        , False)
+                    Try
+                        gfrmSpectrumGraph.Activate()
+                        gfrmSpectrumGraph.Hide()
+                        ' The current position and band globals are set before SetGraphSpectrum is
+                        ' called. Keep this order.
+                        gintCurrentViewPositionNo = i
+                        gintCurrentViewBandNo = 1
+                        gfrmSpectrumGraph.SetGraphSpectrum()
+                        'only one time
+                        gfrmSpectrumGraph.CreateImageFile("Tempgraph.gif")
+                        objMasterDoc.Range.Replace(New System.Text.RegularExpressions.Regex(astrPositionSpectrumTags(i)) _
+                                            , AddressOf frmMeasMFM3000IEC62233Report_IncludePositionSpectrumEvaluator _
+                                            , False)
 
-                    ' The form must stay open until Replace has finished, because the evaluator
-                    ' reads its chart size.
-                    gfrmSpectrumGraph.Close()
-                    gfrmSpectrumGraph = Nothing
+                        ' The form must stay open until Replace has finished, because the evaluator
+                        ' reads its chart size.
+                    Finally
+                        gfrmSpectrumGraph.Close()
+                        gfrmSpectrumGraph.Dispose()
+                        gfrmSpectrumGraph = Nothing
+                    End Try
                 End If
             Next i
             'Save the results
