@@ -274,7 +274,7 @@ Friend Class frmMeasurementMFM3000EN50366
         Try
 
             'Save current position number (grid row number + 1)
-            gintCurrentViewPositionNo = eventArgs.RowIndex + 1
+            If eventArgs.RowIndex >= 0 Then gintCurrentViewPositionNo = eventArgs.RowIndex + 1
 
         Catch ex As Exception
 
@@ -634,19 +634,18 @@ Friend Class frmMeasurementMFM3000EN50366
                     ' passes 22 another page is requested. The last row sits at 625 + 30 + 22 * 20
                     ' = 1095, inside the frame that ends at 1115.
                     If mintPositionCounter <= dgridPositions.RowCount - 1 Then
-                        ' A cell whose Value is Nothing makes ToString throw. The Catch reports
-                        ' it, and HasMorePages keeps its per-page default of False, so the job
-                        ' ends on this page.
-                        PrinterString(myGraphics, dgridPositions.Rows(mintPositionCounter).Cells(0).Value.ToString, myFontLabel, brush, 60, rectYPos + 30 + mintPositionCounter * 20, 100, StringAlignment.Near, 1)
-                        PrinterString(myGraphics, dgridPositions.Rows(mintPositionCounter).Cells(1).Value.ToString, myFontLabel, brush, 100, rectYPos + 30 + mintPositionCounter * 20, 400, StringAlignment.Near, 1)
-                        PrinterString(myGraphics, dgridPositions.Rows(mintPositionCounter).Cells(2).Value.ToString, myFontLabel, brush, 550, rectYPos + 30 + mintPositionCounter * 20, 150, StringAlignment.Near, 1)
+                        ' An empty cell has Value Nothing, which Convert.ToString prints as an
+                        ' empty string.
+                        PrinterString(myGraphics, Convert.ToString(dgridPositions.Rows(mintPositionCounter).Cells(0).Value), myFontLabel, brush, 60, rectYPos + 30 + mintPositionCounter * 20, 100, StringAlignment.Near, 1)
+                        PrinterString(myGraphics, Convert.ToString(dgridPositions.Rows(mintPositionCounter).Cells(1).Value), myFontLabel, brush, 100, rectYPos + 30 + mintPositionCounter * 20, 400, StringAlignment.Near, 1)
+                        PrinterString(myGraphics, Convert.ToString(dgridPositions.Rows(mintPositionCounter).Cells(2).Value), myFontLabel, brush, 550, rectYPos + 30 + mintPositionCounter * 20, 150, StringAlignment.Near, 1)
 
                         mintPositionCounter = mintPositionCounter + 1
 
                         If mintPositionCounter <= 22 Then
                             Continue Do
                         Else
-                            eventArgs.HasMorePages = True
+                            eventArgs.HasMorePages = (mintPositionCounter < dgridPositions.RowCount)
                             Exit Do
                         End If
                     Else
@@ -681,9 +680,9 @@ Friend Class frmMeasurementMFM3000EN50366
                 Pos = mintPositionCounter
                 Do
                     If mintPositionCounter <= dgridPositions.RowCount - 1 Then
-                        PrinterString(myGraphics, dgridPositions.Rows(mintPositionCounter).Cells(0).Value.ToString, myFontLabel, brush, 60, rectYPos + 30 + (mintPositionCounter - Pos) * 20, 100, StringAlignment.Near, 1)
-                        PrinterString(myGraphics, dgridPositions.Rows(mintPositionCounter).Cells(1).Value.ToString, myFontLabel, brush, 100, rectYPos + 30 + (mintPositionCounter - Pos) * 20, 400, StringAlignment.Near, 1)
-                        PrinterString(myGraphics, dgridPositions.Rows(mintPositionCounter).Cells(2).Value.ToString, myFontLabel, brush, 550, rectYPos + 30 + (mintPositionCounter - Pos) * 20, 150, StringAlignment.Near, 1)
+                        PrinterString(myGraphics, Convert.ToString(dgridPositions.Rows(mintPositionCounter).Cells(0).Value), myFontLabel, brush, 60, rectYPos + 30 + (mintPositionCounter - Pos) * 20, 100, StringAlignment.Near, 1)
+                        PrinterString(myGraphics, Convert.ToString(dgridPositions.Rows(mintPositionCounter).Cells(1).Value), myFontLabel, brush, 100, rectYPos + 30 + (mintPositionCounter - Pos) * 20, 400, StringAlignment.Near, 1)
+                        PrinterString(myGraphics, Convert.ToString(dgridPositions.Rows(mintPositionCounter).Cells(2).Value), myFontLabel, brush, 550, rectYPos + 30 + (mintPositionCounter - Pos) * 20, 150, StringAlignment.Near, 1)
 
                         mintPositionCounter = mintPositionCounter + 1
 
@@ -693,7 +692,7 @@ Friend Class frmMeasurementMFM3000EN50366
                         If mintPositionCounter - Pos <= 43 Then
                             Continue Do
                         Else
-                            eventArgs.HasMorePages = True
+                            eventArgs.HasMorePages = (mintPositionCounter < dgridPositions.RowCount)
                             Exit Do
                         End If
                     Else
@@ -711,6 +710,12 @@ Friend Class frmMeasurementMFM3000EN50366
 
             MessageBox.Show(gstrLge_UnexpectedError & ":" & ex.GetType.ToString & "/" & ex.Message & "/" & ProcName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+        Finally
+            myFont.Dispose()
+            myFontHead.Dispose()
+            myFontLabel.Dispose()
+            brush.Dispose()
+            blackPen.Dispose()
         End Try
 
     End Sub
@@ -924,7 +929,7 @@ Friend Class frmMeasurementMFM3000EN50366
             gfrmMFMStorageHandler = New frmMFMStorageHandler
 
             ' Show storage handling form
-            frmMFMStorageHandler.ShowDialog()
+            gfrmMFMStorageHandler.ShowDialog()
 
         Catch ex As Exception
 

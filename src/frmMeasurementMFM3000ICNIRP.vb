@@ -193,8 +193,8 @@ Friend Class frmMeasurementMFM3000ICNIRP
 
         Try
             ' Grid row indices are 0-based and position numbers are 1-based. A click on a column
-            ' header gives RowIndex -1, which sets position 0.
-            gintCurrentViewPositionNo = e.RowIndex + 1
+            ' header gives RowIndex -1, which is ignored.
+            If e.RowIndex >= 0 Then gintCurrentViewPositionNo = e.RowIndex + 1
         Catch Exp As Exception
             ErrorLogWrite(cstrProcname, Exp.Source & ": " & Exp.GetType().ToString & "/" & Exp.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & Exp.GetType().ToString & "/" & Exp.Message & "/" & cstrProcname, _
@@ -439,18 +439,18 @@ Friend Class frmMeasurementMFM3000ICNIRP
                         EventArgs.HasMorePages = False
                         Exit Do
                     End If
-                    ' Cells are read with Value.ToString. A cell whose Value is Nothing raises an
-                    ' exception, and the Catch below logs it and ends the page.
-                    PrinterString(gr, dgridPositions.Rows(intPositionCount).Cells(0).Value.ToString, NormalFont, SolidBrush, xCorner + 10, yCorner + 30 + intPositionCount * 20, 100, StringAlignment.Near, 1)
-                    PrinterString(gr, dgridPositions.Rows(intPositionCount).Cells(1).Value.ToString, NormalFont, SolidBrush, 100, yCorner + 30 + intPositionCount * 20, 400, StringAlignment.Near, 1)
-                    PrinterString(gr, dgridPositions.Rows(intPositionCount).Cells(2).Value.ToString, NormalFont, SolidBrush, 550, yCorner + 30 + intPositionCount * 20, 150, StringAlignment.Near, 1)
+                    ' An empty cell has Value Nothing, which Convert.ToString prints as an empty
+                    ' string.
+                    PrinterString(gr, Convert.ToString(dgridPositions.Rows(intPositionCount).Cells(0).Value), NormalFont, SolidBrush, xCorner + 10, yCorner + 30 + intPositionCount * 20, 100, StringAlignment.Near, 1)
+                    PrinterString(gr, Convert.ToString(dgridPositions.Rows(intPositionCount).Cells(1).Value), NormalFont, SolidBrush, 100, yCorner + 30 + intPositionCount * 20, 400, StringAlignment.Near, 1)
+                    PrinterString(gr, Convert.ToString(dgridPositions.Rows(intPositionCount).Cells(2).Value), NormalFont, SolidBrush, 550, yCorner + 30 + intPositionCount * 20, 150, StringAlignment.Near, 1)
                     intPositionCount += 1
                     ' Page 1 holds rows 0 to 22, which is 23 rows. The last one is drawn at y =
                     ' 625 + 30 + 22 * 20 = 1095, inside the frame that ends at 625 + 490 = 1115.
                     ' Reaching the limit asks for another page, and intPositionCount carries the
                     ' next row index into it.
                     If intPositionCount > 22 Then
-                        EventArgs.HasMorePages = True
+                        EventArgs.HasMorePages = (intPositionCount < dgridPositions.RowCount)
                         Exit Do
                     End If
                 Loop
@@ -481,12 +481,12 @@ Friend Class frmMeasurementMFM3000ICNIRP
                         EventArgs.HasMorePages = False
                         Exit Do
                     End If
-                    PrinterString(gr, dgridPositions.Rows(intPositionCount).Cells(0).Value.ToString, NormalFont, SolidBrush, xCorner + 10, yCorner + 30 + (intPositionCount - intPositionOffset) * 20, 100, StringAlignment.Near, 1)
-                    PrinterString(gr, dgridPositions.Rows(intPositionCount).Cells(1).Value.ToString, NormalFont, SolidBrush, 100, yCorner + 30 + (intPositionCount - intPositionOffset) * 20, 400, StringAlignment.Near, 1)
-                    PrinterString(gr, dgridPositions.Rows(intPositionCount).Cells(2).Value.ToString, NormalFont, SolidBrush, 550, yCorner + 30 + (intPositionCount - intPositionOffset) * 20, 150, StringAlignment.Near, 1)
+                    PrinterString(gr, Convert.ToString(dgridPositions.Rows(intPositionCount).Cells(0).Value), NormalFont, SolidBrush, xCorner + 10, yCorner + 30 + (intPositionCount - intPositionOffset) * 20, 100, StringAlignment.Near, 1)
+                    PrinterString(gr, Convert.ToString(dgridPositions.Rows(intPositionCount).Cells(1).Value), NormalFont, SolidBrush, 100, yCorner + 30 + (intPositionCount - intPositionOffset) * 20, 400, StringAlignment.Near, 1)
+                    PrinterString(gr, Convert.ToString(dgridPositions.Rows(intPositionCount).Cells(2).Value), NormalFont, SolidBrush, 550, yCorner + 30 + (intPositionCount - intPositionOffset) * 20, 150, StringAlignment.Near, 1)
                     intPositionCount += 1
                     If (intPositionCount - intPositionOffset) > 43 Then
-                        EventArgs.HasMorePages = True
+                        EventArgs.HasMorePages = (intPositionCount < dgridPositions.RowCount)
                         Exit Do
                     End If
                 Loop
@@ -496,6 +496,12 @@ Friend Class frmMeasurementMFM3000ICNIRP
             ErrorLogWrite(cstrProcname, Exp.Source & ": " & Exp.GetType().ToString & "/" & Exp.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & Exp.GetType().ToString & "/" & Exp.Message & "/" & cstrProcname, _
                  "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            HeaderFont.Dispose()
+            HeaderFont_2.Dispose()
+            NormalFont.Dispose()
+            SolidBrush.Dispose()
+            BorderPen.Dispose()
         End Try
 
     End Sub
@@ -574,9 +580,9 @@ Friend Class frmMeasurementMFM3000ICNIRP
 
             ' Every row goes on a single page. Nothing in this routine sets HasMorePages.
             For intCounter As Integer = 0 To dgridPositions.RowCount - 1
-                PrinterString(gr, dgridPositions.Rows(intCounter).Cells(0).Value.ToString, NormalFont, SolidBrush, xCorner + 10, yCorner + 40 + intCounter * 20, 100, StringAlignment.Near, 1)
-                PrinterString(gr, dgridPositions.Rows(intCounter).Cells(1).Value.ToString, NormalFont, SolidBrush, 100, yCorner + 40 + intCounter * 20, 400, StringAlignment.Near, 1)
-                PrinterString(gr, dgridPositions.Rows(intCounter).Cells(2).Value.ToString, NormalFont, SolidBrush, 600, yCorner + 40 + intCounter * 20, 100, StringAlignment.Near, 1)
+                PrinterString(gr, Convert.ToString(dgridPositions.Rows(intCounter).Cells(0).Value), NormalFont, SolidBrush, xCorner + 10, yCorner + 40 + intCounter * 20, 100, StringAlignment.Near, 1)
+                PrinterString(gr, Convert.ToString(dgridPositions.Rows(intCounter).Cells(1).Value), NormalFont, SolidBrush, 100, yCorner + 40 + intCounter * 20, 400, StringAlignment.Near, 1)
+                PrinterString(gr, Convert.ToString(dgridPositions.Rows(intCounter).Cells(2).Value), NormalFont, SolidBrush, 600, yCorner + 40 + intCounter * 20, 100, StringAlignment.Near, 1)
             Next intCounter
 
             gr.Dispose()
@@ -630,7 +636,7 @@ Friend Class frmMeasurementMFM3000ICNIRP
         Try
             gfrmMFMStorageHandler = New frmMFMStorageHandler()
             'just open frmMFMStorageHandler dialog box, rest is done in frmMFMStorageHandler
-            frmMFMStorageHandler.ShowDialog()
+            gfrmMFMStorageHandler.ShowDialog()
         Catch Exp As Exception
             MessageBox.Show(Exp.Source & ": " & Exp.Message)
             ErrorLogWrite(cstrProcname, Exp.Source & ": " & Exp.GetType.ToString & "/" & Exp.Message)

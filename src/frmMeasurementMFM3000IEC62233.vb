@@ -204,8 +204,8 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
         Try
 
             ' Row indexes are 0-based and positions 1-based, so the third row gives position 3. A
-            ' click on a column header has RowIndex -1 and gives 0.
-            gintCurrentViewPositionNo = e.RowIndex + 1
+            ' click on a column header has RowIndex -1, which is ignored.
+            If e.RowIndex >= 0 Then gintCurrentViewPositionNo = e.RowIndex + 1
 
         Catch ex As Exception
 
@@ -476,18 +476,17 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
                 mintprintRowIndex = 0
                 ' Reads as "while mintprintRowIndex <= RowCount - 1".
                 While Not mintprintRowIndex > dgridPositions.RowCount - 1
-                    ' Value.ToString needs a value in every cell. A cell holding Nothing throws
-                    ' here, and the Catch below logs it and shows the message, so the page stops
-                    ' at that row.
-                    PrinterString(Gr, dgridPositions.Rows(mintprintRowIndex).Cells(0).Value.ToString(), prFontSub, stBrush, 60, svi + 30 + mintprintRowIndex * 20, 100, StringAlignment.Near, 1)
-                    PrinterString(Gr, dgridPositions.Rows(mintprintRowIndex).Cells(1).Value.ToString(), prFontSub, stBrush, 100, svi + 30 + mintprintRowIndex * 20, 400, StringAlignment.Near, 1)
-                    PrinterString(Gr, dgridPositions.Rows(mintprintRowIndex).Cells(2).Value.ToString(), prFontSub, stBrush, 550, svi + 30 + mintprintRowIndex * 20, 150, StringAlignment.Near, 1)
+                    ' An empty cell has Value Nothing, which Convert.ToString prints as an empty
+                    ' string.
+                    PrinterString(Gr, Convert.ToString(dgridPositions.Rows(mintprintRowIndex).Cells(0).Value), prFontSub, stBrush, 60, svi + 30 + mintprintRowIndex * 20, 100, StringAlignment.Near, 1)
+                    PrinterString(Gr, Convert.ToString(dgridPositions.Rows(mintprintRowIndex).Cells(1).Value), prFontSub, stBrush, 100, svi + 30 + mintprintRowIndex * 20, 400, StringAlignment.Near, 1)
+                    PrinterString(Gr, Convert.ToString(dgridPositions.Rows(mintprintRowIndex).Cells(2).Value), prFontSub, stBrush, 550, svi + 30 + mintprintRowIndex * 20, 150, StringAlignment.Near, 1)
                     mintprintRowIndex += 1
                     ' Rows sit 20 units apart, starting at svi + 30, so page 1 holds indices 0 to
                     ' 22. The last row lands at 655 + 22 * 20 = 1095, inside the box that ends at
                     ' 625 + 490 = 1115.
                     If mintprintRowIndex > 22 Then
-                        e.HasMorePages = True
+                        e.HasMorePages = (mintprintRowIndex < dgridPositions.RowCount)
                         Exit While
                     End If
 
@@ -517,16 +516,16 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
                 k = mintprintRowIndex
 
                 While Not mintprintRowIndex > dgridPositions.RowCount - 1
-                    PrinterString(Gr, dgridPositions.Rows(mintprintRowIndex).Cells(0).Value.ToString(), prFontSub, stBrush, 60, svi + 30 + (mintprintRowIndex - k) * 20, 100, StringAlignment.Near, 1)
-                    PrinterString(Gr, dgridPositions.Rows(mintprintRowIndex).Cells(1).Value.ToString(), prFontSub, stBrush, 100, svi + 30 + (mintprintRowIndex - k) * 20, 400, StringAlignment.Near, 1)
-                    PrinterString(Gr, dgridPositions.Rows(mintprintRowIndex).Cells(2).Value.ToString(), prFontSub, stBrush, 550, svi + 30 + (mintprintRowIndex - k) * 20, 150, StringAlignment.Near, 1)
+                    PrinterString(Gr, Convert.ToString(dgridPositions.Rows(mintprintRowIndex).Cells(0).Value), prFontSub, stBrush, 60, svi + 30 + (mintprintRowIndex - k) * 20, 100, StringAlignment.Near, 1)
+                    PrinterString(Gr, Convert.ToString(dgridPositions.Rows(mintprintRowIndex).Cells(1).Value), prFontSub, stBrush, 100, svi + 30 + (mintprintRowIndex - k) * 20, 400, StringAlignment.Near, 1)
+                    PrinterString(Gr, Convert.ToString(dgridPositions.Rows(mintprintRowIndex).Cells(2).Value), prFontSub, stBrush, 550, svi + 30 + (mintprintRowIndex - k) * 20, 150, StringAlignment.Near, 1)
                     mintprintRowIndex += 1
                     ' k is the first index on this page, so 44 rows fit. The last one lands at 230
                     ' + 43 * 20 = 1090, inside the box that ends at 200 + 920 = 1120. With 60
                     ' rows, page 1 prints rows 0 to 22 and page 2 prints rows 23 to 59, which ends
                     ' the job.
                     If (mintprintRowIndex - k) > 43 Then
-                        e.HasMorePages = True
+                        e.HasMorePages = (mintprintRowIndex < dgridPositions.RowCount)
                         Exit While
                     End If
 
@@ -539,6 +538,12 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
 
             ErrorLogWrite(strFunctionName, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message)
             MessageBox.Show(gstrLge_UnexpectedError & ":" & ex.GetType.ToString & "/" & ex.Message & "/" & strFunctionName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+        Finally
+            prFont.Dispose()
+            prFontHeading.Dispose()
+            prFontSub.Dispose()
+            stBrush.Dispose()
+            pen1.Dispose()
         End Try
 
     End Sub
@@ -633,9 +638,9 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
             PrinterString(Gr, dgridPositions.Columns(2).HeaderText, prFontSub, stBrush, 600, svi + 5, 100, StringAlignment.Near, 2)
 
             For k = 0 To dgridPositions.RowCount - 1
-                PrinterString(Gr, dgridPositions.Rows(k).Cells(0).Value.ToString(), prFontSub, stBrush, 60, svi + 40 + k * 20, 100, StringAlignment.Near, 1)
-                PrinterString(Gr, dgridPositions.Rows(k).Cells(1).Value.ToString(), prFontSub, stBrush, 100, svi + 40 + k * 20, 400, StringAlignment.Near, 1)
-                PrinterString(Gr, dgridPositions.Rows(k).Cells(2).Value.ToString(), prFontSub, stBrush, 600, svi + 40 + k * 20, 100, StringAlignment.Near, 1)
+                PrinterString(Gr, Convert.ToString(dgridPositions.Rows(k).Cells(0).Value), prFontSub, stBrush, 60, svi + 40 + k * 20, 100, StringAlignment.Near, 1)
+                PrinterString(Gr, Convert.ToString(dgridPositions.Rows(k).Cells(1).Value), prFontSub, stBrush, 100, svi + 40 + k * 20, 400, StringAlignment.Near, 1)
+                PrinterString(Gr, Convert.ToString(dgridPositions.Rows(k).Cells(2).Value), prFontSub, stBrush, 600, svi + 40 + k * 20, 100, StringAlignment.Near, 1)
             Next
 
             Gr.Dispose()
@@ -789,7 +794,7 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
         Try
             gfrmMFMStorageHandler = New frmMFMStorageHandler
             ' Shown modally, so this form waits until the storage dialog closes.
-            My.Forms.frmMFMStorageHandler.ShowDialog()
+            gfrmMFMStorageHandler.ShowDialog()
 
         Catch ex As Exception
             MessageBox.Show(ex.Source & ": " & ex.Message)
