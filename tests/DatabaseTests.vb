@@ -130,6 +130,8 @@ Public Class DatabaseTests
         Next
         Execute("DELETE * FROM tblMeasValue WHERE ([MeasNo] = 99);")
         Dim lngBefore = New FileInfo(gstructConfig.DatabaseName).Length
+        ' A copy left by an earlier repair that stopped half-way.
+        File.WriteAllText(Path.Combine(Application.StartupPath, "TempDB.mdb"), "")
         Answer("Yes")
         Click(gfrmMain.mnuFileDataseRepair)
         Assert.True(New FileInfo(gstructConfig.DatabaseName).Length < lngBefore)
@@ -384,6 +386,7 @@ Public Class DatabaseTests
         Assert.Equal("Lund", gclsApplicant.City(1))
         ' The designer hides the Delete button; its handler is the program's way to delete.
         GetType(frmApplicant).GetMethod("btnDelete_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.btnDelete, EventArgs.Empty})
+        Assert.Equal({"New Applicant"}, frm.cbxApplicant.Items.Cast(Of String).ToArray())
         gclsApplicant = New clsApplicant
         ApplicantAllRead()
         Assert.Equal(0, gclsApplicant.ItemCount)

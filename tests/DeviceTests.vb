@@ -140,15 +140,25 @@ Public Class DeviceTests
     Public Sub J12_MeasureFillsPositionAndSaveStoresBandAndValues()
         StartWithInstrument(NewDatabase("Device12"), "RMS=250", "Frequency=50", "LowFreq=5", "HighFreq=400000")
         Dim frmMeasurement = OpenNormalMeasurement()
+        Dim dgridPositions = Child(Of DataGridView)(frmMeasurement, "dgridPositions")
+        ' A click on a column header (row -1, as Windows reports it; Mono raises none) keeps the position picked.
+        GetType(frmMeasurementMFM3000Normal).GetMethod("dgridPositions_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmMeasurement, {dgridPositions, New DataGridViewCellEventArgs(0, -1)})
         Child(Of Button)(frmMeasurement, "btnMeasure").PerformClick()
         WaitFor(Function() gintMeasureStatus = 0, 10)
-        Dim dgridPositions = Child(Of DataGridView)(frmMeasurement, "dgridPositions")
         Assert.Equal("250.0 (5Hz - 400kHz)", dgridPositions.Rows(0).Cells(2).Value)
         Dim aintBins = Enumerable.Range(1, 295).Select(Function(k) gclsCurrentMeasurement.MeasValue(1, 1, k)).ToArray()
         Assert.True(aintBins.Max() > aintBins.Min())
 
-        Answer("OK")
-        Child(Of Button)(frmMeasurement, "btnSave").PerformClick()
+        ' Saved on a day-first, decimal-comma system; Jet reads date literals month first.
+        Child(Of DateTimePicker)(frmMeasurement, "MeasDateTimePicker").Value = New Date(2024, 3, 16, 9, 5, 0)
+        Dim cultureBefore = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Answer("OK")
+            Child(Of Button)(frmMeasurement, "btnSave").PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultureBefore
+        End Try
         Assert.Equal({"Saved!"}, Messages)
         Dim lngIDNo = gclsCurrentMeasurement.IDNo
         gclsCurrentMeasurement = New clsMeasurement With {.IDNo = lngIDNo}
@@ -157,6 +167,8 @@ Public Class DeviceTests
         MFMAccess.BandRead()
         MFMAccess.MeasValueRead()
         With gclsCurrentMeasurement
+            Assert.Equal(New Date(2024, 3, 16, 9, 5, 0), .MeasDate)
+            Assert.Equal(1, .PositionsCount)
             Assert.Equal(250, .RMSValue(1, 1), 2)
             Assert.Equal(1, .BandStandardNo(1, 1))
             Assert.Equal(5, .LowFreqLimit(1, 1))

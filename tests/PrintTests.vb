@@ -101,9 +101,9 @@ Public Class PrintTests
         Return Run("pdfinfo", """" & strPdf & """").Split({vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Page size:"))
     End Function
 
-    ''' <summary>The first page of a measurement printout: the fields of the form and the positions.</summary>
+    ''' <summary>The one page of a measurement printout whose 23 positions fill it: the fields of the form and the positions.</summary>
     Private Function FirstPage(ByVal intStandardNo As Integer) As String
-        Dim strPdf = Printout(StoreAndOpen(intStandardNo, 3))
+        Dim strPdf = Printout(StoreAndOpen(intStandardNo, 23))
         Dim astrPages = Pages(strPdf)
         Assert.Single(astrPages)
         Assert.Contains("595 x 841", PageSize(strPdf))
