@@ -502,8 +502,8 @@ Friend Class EFMSerialComm
 
         Try
 
-            iACKpos = InStr(strAnswer, Chr(6))
-            iNAKpos = InStr(strAnswer, Chr(21))
+            iACKpos = InStr(strAnswer, Chr(ACK))
+            iNAKpos = InStr(strAnswer, Chr(NAK))
             iStartOfTextPos = InStr(strAnswer, Chr(1))
             iEndOfTextPos = InStr(strAnswer, Chr(4))
             ' With no start marker, or an end marker before it, nothing is parsed and the result

@@ -879,7 +879,7 @@ Module MFM3000SWGlobal
                                 gflagNAck = True
                                 gstrMessageReceived = Nothing
                                 gflagUSBSend = False 'not busy anymore and available for sending
-                            ElseIf InStr(gstrMessageReceived, ChrW(24)) > 0 Then
+                            ElseIf InStr(gstrMessageReceived, Chr(CAN)) > 0 Then
                                 gflagBusy = True
                                 gstrMessageReceived = Nothing
                                 gflagUSBSend = False

@@ -73,7 +73,7 @@ Friend Class clsMFMSpectrumFetch
             End If
             If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
                 ' Frame: STX, command, checksum padded to 3 digits, ETX.
-                MFMSendString(Chr(2) & strCommand & Format$(Checksum(strCommand), "000") & Chr(3))
+                MFMSendString(Chr(STX) & strCommand & Format$(Checksum(strCommand), "000") & Chr(ETX))
                 gdateUSBSend = Now
                 gflagUSBSend = True
             End If
@@ -232,14 +232,14 @@ Friend Class clsMFMSpectrumFetch
                                 End If
 
                                 'Send ACK to MFM3000
-                                MFMSendString(Chr(6))
+                                MFMSendString(Chr(ACK))
                                 gdateUSBSend = Now
                                 gflagUSBSend = True
                             Else
                                 'Not a valid packet
                                 mintRxLen = 0
 
-                                MFMSendString(Chr(21))
+                                MFMSendString(Chr(NAK))
                                 gdateUSBSend = Now
                                 gflagUSBSend = True
                             End If
@@ -255,7 +255,7 @@ Friend Class clsMFMSpectrumFetch
                         gflagFetchSpectrumDone = True
                         mstrStatusText = "Done!"
 
-                        MFMSendString(Chr(6))
+                        MFMSendString(Chr(ACK))
                         gdateUSBSend = Now
                         gflagUSBSend = True
                     ElseIf intPacketHead = 24 Then
@@ -263,7 +263,7 @@ Friend Class clsMFMSpectrumFetch
                         mflagReceiving = False
                         mstrStatusText = "Instrument cancelled!"
 
-                        MFMSendString(Chr(6))
+                        MFMSendString(Chr(ACK))
                         gdateUSBSend = Now
                         gflagUSBSend = True
                     End If

@@ -73,7 +73,7 @@ Friend Class clsMFMStorageFetch
     If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
       ' Frame: STX, command, checksum as three decimal digits, ETX. A checksum of 7 is sent as
       ' "007".
-      strStringSend = Chr(2) & strCommand & Format(Checksum(strCommand), "000") & Chr(3)
+      strStringSend = Chr(STX) & strCommand & Format(Checksum(strCommand), "000") & Chr(ETX)
       MFMSendString(strStringSend)
       gflagUSBSend = True
     End If
@@ -105,7 +105,7 @@ Friend Class clsMFMStorageFetch
     If mintSpectrumNo = -1 Then
       If gflagUSBSend = False Then
         If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
-          MFMSendString(Chr(2) & stringStatus & Format(Checksum(stringStatus), "000") & Chr(3))
+          MFMSendString(Chr(STX) & stringStatus & Format(Checksum(stringStatus), "000") & Chr(ETX))
           gflagUSBSend = True
         End If
       End If
@@ -120,7 +120,7 @@ Friend Class clsMFMStorageFetch
 
         strStringSend = stringLoading & mintSpectrumNo.ToString & ";"
         If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
-          MFMSendString(Chr(2) & strStringSend & Format(Checksum(strStringSend), "000") & Chr(3))
+          MFMSendString(Chr(STX) & strStringSend & Format(Checksum(strStringSend), "000") & Chr(ETX))
           gflagUSBSend = True
         End If
 
@@ -148,7 +148,7 @@ Friend Class clsMFMStorageFetch
       If mflagReceiveFinished = True And mflagReceiveCompleted = False And gflagUSBSend = False Then
         strStringSend = ":SYST:ERASE;" 'clear the storage
         If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
-          MFMSendString(Chr(2) & strStringSend & Format(Checksum(strStringSend), "000") & Chr(3))
+          MFMSendString(Chr(STX) & strStringSend & Format(Checksum(strStringSend), "000") & Chr(ETX))
           gflagUSBSend = True
         End If
         gflagUSBSend = False
@@ -237,8 +237,8 @@ Friend Class clsMFMStorageFetch
 
       If gflagCommLogging Then CommLogWrite("Receive: " & mstrUSBRec)
 
-      STXpos = InStr(mstrUSBRec, Chr(2), CompareMethod.Binary)
-      ETXpos = InStr(STXpos + 1, mstrUSBRec, Chr(3), CompareMethod.Binary)
+      STXpos = InStr(mstrUSBRec, Chr(STX), CompareMethod.Binary)
+      ETXpos = InStr(STXpos + 1, mstrUSBRec, Chr(ETX), CompareMethod.Binary)
 
 
       ' The reply flags are reset on every received chunk, so each one holds only for the latest
@@ -268,19 +268,19 @@ Friend Class clsMFMStorageFetch
         mstrUSBRec = Nothing
         gflagUSBSend = False
 
-      ElseIf InStr(mstrUSBRec, Chr(6), CompareMethod.Binary) > 0 Then
+      ElseIf InStr(mstrUSBRec, Chr(ACK), CompareMethod.Binary) > 0 Then
         gflagAck = True
         mstrUSBRec = Nothing
         gflagUSBSend = False
 
         mflagReceiveFinished = False
 
-      ElseIf InStr(mstrUSBRec, Chr(21), CompareMethod.Binary) > 0 Then
+      ElseIf InStr(mstrUSBRec, Chr(NAK), CompareMethod.Binary) > 0 Then
         gflagNAck = True
         mstrUSBRec = Nothing
         gflagUSBSend = False
 
-      ElseIf InStr(mstrUSBRec, Chr(24), CompareMethod.Binary) > 0 Then
+      ElseIf InStr(mstrUSBRec, Chr(CAN), CompareMethod.Binary) > 0 Then
         gflagBusy = True
         mstrUSBRec = Nothing
         gflagUSBSend = False

@@ -125,7 +125,7 @@ Friend Class frmMFMDevice
             'Open USB device
             If OpenUSBDevice(gstrUSBDeviceName(gintCurrentDeviceNo), 115000) Then
                 'Send commands
-                Call MFMSendString(Chr(2) & lstrCommand & Format(Checksum(lstrCommand), "000") & Chr(3))
+                Call MFMSendString(Chr(STX) & lstrCommand & Format(Checksum(lstrCommand), "000") & Chr(ETX))
             End If
 
         Catch ex As System.Exception

@@ -302,7 +302,7 @@ Partial Friend Class frmMeasurementMFM3000IEC62233
             gintMeasureStatus = 1
             ' The frame is Chr(2), the command text, its checksum padded to three digits, then
             ' Chr(3). A checksum of 7 is sent as "007".
-            Call MFMSendString(Chr(2) & cstrCommand & Format(USBCommGlobal.Checksum(cstrCommand), "000") & Chr(3))
+            Call MFMSendString(Chr(STX) & cstrCommand & Format(USBCommGlobal.Checksum(cstrCommand), "000") & Chr(ETX))
 
         End If
 

@@ -363,8 +363,8 @@ Partial Friend Class frmMeasurementTCOTest
                                 USBCommGlobal.CommLogWrite("Receive USB " & intModuleNo.ToString & ": " & strText)
                             End If
 
-                            STX_pos = InStr(gstrReceiveBuffer, Chr(2), CompareMethod.Binary)
-                            ETX_pos = InStr(STX_pos + 1, gstrReceiveBuffer, Chr(3), CompareMethod.Binary)
+                            STX_pos = InStr(gstrReceiveBuffer, Chr(STX), CompareMethod.Binary)
+                            ETX_pos = InStr(STX_pos + 1, gstrReceiveBuffer, Chr(ETX), CompareMethod.Binary)
 
                             ' These flags are reset on every successful read, so they reflect only
                             ' this call's data. Anything polling them has to check before the next
@@ -402,13 +402,13 @@ Partial Friend Class frmMeasurementTCOTest
                                 ' ACK, NAK and CAN are looked for only when no complete frame is
                                 ' present. The first match in this order sets its flag and empties
                                 ' the buffer.
-                                If (InStr(gstrReceiveBuffer, Chr(6), CompareMethod.Binary) > 0) Then
+                                If (InStr(gstrReceiveBuffer, Chr(ACK), CompareMethod.Binary) > 0) Then
                                     gflagUSBConfirmMsg(intModuleNo) = True
                                     gstrReceiveBuffer = Nothing
-                                ElseIf InStr(gstrReceiveBuffer, Chr(21), CompareMethod.Binary) > 0 Then
+                                ElseIf InStr(gstrReceiveBuffer, Chr(NAK), CompareMethod.Binary) > 0 Then
                                     gflagUSBERRMsg(intModuleNo) = True
                                     gstrReceiveBuffer = Nothing
-                                ElseIf InStr(gstrReceiveBuffer, Chr(24), CompareMethod.Binary) > 0 Then
+                                ElseIf InStr(gstrReceiveBuffer, Chr(CAN), CompareMethod.Binary) > 0 Then
                                     gflagUSBCANMsg(intModuleNo) = True
                                     gstrReceiveBuffer = Nothing
                                 End If

@@ -237,17 +237,17 @@ Partial Class frmMeasurementTCOTest
                             strSerialInputBuffer = Mid(strSerialInputBuffer, intCntrlD + 1)
                         End SyncLock
                         Call ReadEFM200Message(strFrame)
-                    ElseIf InStr(strSerialInputBuffer, Chr(6)) > 0 Then
+                    ElseIf InStr(strSerialInputBuffer, Chr(ACK)) > 0 Then
                         'this could be an Ack
                         gflagAck = True
                         SyncLock objSerialBufferLock
-                            strSerialInputBuffer = Mid(strSerialInputBuffer, InStr(strSerialInputBuffer, Chr(6)) + 1)
+                            strSerialInputBuffer = Mid(strSerialInputBuffer, InStr(strSerialInputBuffer, Chr(ACK)) + 1)
                         End SyncLock
-                    ElseIf InStr(strSerialInputBuffer, Chr(21)) > 0 Then
+                    ElseIf InStr(strSerialInputBuffer, Chr(NAK)) > 0 Then
                         'this could be a NAck
                         gflagNAck = True
                         SyncLock objSerialBufferLock
-                            strSerialInputBuffer = Mid(strSerialInputBuffer, InStr(strSerialInputBuffer, Chr(21)) + 1)
+                            strSerialInputBuffer = Mid(strSerialInputBuffer, InStr(strSerialInputBuffer, Chr(NAK)) + 1)
                         End SyncLock
                     End If
                 End If

@@ -259,7 +259,7 @@ Partial Friend Class frmMeasurementTCOTest
                                 ' The frame is STX, the command, its checksum padded to three
                                 ' digits, then ETX; a checksum of 7 goes out as "007". intCommStep
                                 ' picks the command: 1 for start, 2 for fetch.
-                                USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(3))
+                                USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(ETX))
                                 blnGetReply(mlngGeneralCounter) = False
                                 blnNoReply(mlngGeneralCounter) = False
                                 blnNoReplyCheck(mlngGeneralCounter) = True
@@ -271,7 +271,7 @@ Partial Friend Class frmMeasurementTCOTest
                             If blnNoReply(mlngGeneralCounter) Or blnNg(mlngGeneralCounter) Then
                                 USBCountISL(mlngGeneralCounter)
                                 If USBDeviceSendRead(mlngGeneralCounter, gstrUSBDeviceName(mlngGeneralCounter), 115000) Then
-                                    USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(3))
+                                    USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(ETX))
                                     blnGetReply(mlngGeneralCounter) = False
                                     blnNoReply(mlngGeneralCounter) = False
                                     blnNoReplyCheck(mlngGeneralCounter) = True
@@ -281,7 +281,7 @@ Partial Friend Class frmMeasurementTCOTest
                                 blnNoReplyCheck(mlngGeneralCounter) = False
                                 USBCountISL(mlngGeneralCounter)
                                 If USBDeviceSendRead(mlngGeneralCounter, gstrUSBDeviceName(mlngGeneralCounter), 115000) Then
-                                    USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(3))
+                                    USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(ETX))
                                     blnGetReply(mlngGeneralCounter) = False
                                     blnNoReply(mlngGeneralCounter) = False
                                     blnNoReplyCheck(mlngGeneralCounter) = True
@@ -300,7 +300,7 @@ Partial Friend Class frmMeasurementTCOTest
                         USBCountISL(mlngGeneralCounter)
                         blnSystemClsCheck(mlngGeneralCounter) = False
                         If USBDeviceSendRead(mlngGeneralCounter, gstrUSBDeviceName(mlngGeneralCounter), 115000) Then
-                            USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(3))
+                            USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(ETX))
                             blnGetReply(mlngGeneralCounter) = False
                             blnNoReply(mlngGeneralCounter) = False
                             blnNoReplyCheck(mlngGeneralCounter) = True
@@ -380,7 +380,7 @@ Partial Friend Class frmMeasurementTCOTest
                             blnNoReply(bytUSB_Counter_Reply_Not) = False
                             USBCountISL(bytUSB_Counter_Reply_Not)
                             If USBDeviceSendRead(bytUSB_Counter_Reply_Not, gstrUSBDeviceName(bytUSB_Counter_Reply_Not), 115000) Then
-                                USBSendData(bytUSB_Counter_Reply_Not, Chr(2) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(3))
+                                USBSendData(bytUSB_Counter_Reply_Not, Chr(STX) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(ETX))
                                 blnNoReplyCheck(bytUSB_Counter_Reply_Not) = True
                                 GotLastPosLimit = Now
                             End If
@@ -390,7 +390,7 @@ Partial Friend Class frmMeasurementTCOTest
                                 blnNoReply(bytUSB_Counter_Reply_Not) = False
                                 USBCountISL(bytUSB_Counter_Reply_Not)
                                 If USBDeviceSendRead(bytUSB_Counter_Reply_Not, gstrUSBDeviceName(bytUSB_Counter_Reply_Not), 115000) Then
-                                    USBSendData(bytUSB_Counter_Reply_Not, Chr(2) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(3))
+                                    USBSendData(bytUSB_Counter_Reply_Not, Chr(STX) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(ETX))
                                     blnNoReplyCheck(bytUSB_Counter_Reply_Not) = True
                                     GotLastPosLimit = Now
                                 End If
@@ -401,7 +401,7 @@ Partial Friend Class frmMeasurementTCOTest
                                 blnNoReplyCheck(bytUSB_Counter_Reply_Not) = False
                                 USBCountISL(bytUSB_Counter_Reply_Not)
                                 If USBDeviceSendRead(bytUSB_Counter_Reply_Not, gstrUSBDeviceName(bytUSB_Counter_Reply_Not), 115000) Then
-                                    USBSendData(bytUSB_Counter_Reply_Not, Chr(2) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(3))
+                                    USBSendData(bytUSB_Counter_Reply_Not, Chr(STX) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(ETX))
                                     blnGetReply(bytUSB_Counter_Reply_Not) = False
                                     blnNoReply(bytUSB_Counter_Reply_Not) = False
                                     blnNoReplyCheck(bytUSB_Counter_Reply_Not) = True
@@ -417,7 +417,7 @@ Partial Friend Class frmMeasurementTCOTest
                     blnNoReply(bytUSB_Counter_Reply_Not) = False
                     USBCountISL(bytUSB_Counter_Reply_Not)
                     If USBDeviceSendRead(bytUSB_Counter_Reply_Not, gstrUSBDeviceName(bytUSB_Counter_Reply_Not), 115000) Then
-                        USBSendData(bytUSB_Counter_Reply_Not, Chr(2) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(3))
+                        USBSendData(bytUSB_Counter_Reply_Not, Chr(STX) & strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(bytUSB_Counter_Reply_Not))), "000") & Chr(ETX))
                         blnNoReplyCheck(bytUSB_Counter_Reply_Not) = True
                         GotLastPosLimit = Now
                     End If
@@ -446,7 +446,7 @@ Partial Friend Class frmMeasurementTCOTest
             gclsCurrentMeasurement.RMSValue(intusb2number, 2) = -1
             USBCountISL(mlngGeneralCounter)
             If USBDeviceSendRead(mlngGeneralCounter, gstrUSBDeviceName(mlngGeneralCounter), 115000) Then
-                USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand & Format(USBCommGlobal.Checksum(strMeasurementCommand), "000") & Chr(3))
+                USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand & Format(USBCommGlobal.Checksum(strMeasurementCommand), "000") & Chr(ETX))
             End If
         Next mlngGeneralCounter
     End Sub
@@ -477,14 +477,14 @@ Partial Friend Class frmMeasurementTCOTest
                 gclsCurrentMeasurement.RMSValue(intusb2number, 2) = -1
                 USBCountISL(mlngGeneralCounter)
                 If USBDeviceSendRead(mlngGeneralCounter, gstrUSBDeviceName(mlngGeneralCounter), 115000) Then
-                    USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(3))
+                    USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(ETX))
                 End If
             ElseIf blnNoReply(mlngGeneralCounter) Or blnNg(mlngGeneralCounter) Then
                 blnNoReply(mlngGeneralCounter) = False
                 blnNg(mlngGeneralCounter) = False
                 USBCountISL(mlngGeneralCounter)
                 If USBDeviceSendRead(mlngGeneralCounter, gstrUSBDeviceName(mlngGeneralCounter), 115000) Then
-                    USBSendData(mlngGeneralCounter, Chr(2) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(3))
+                    USBSendData(mlngGeneralCounter, Chr(STX) & strMeasurementCommand(intCommStep(mlngGeneralCounter)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(mlngGeneralCounter))), "000") & Chr(ETX))
                 End If
             End If
         Next mlngGeneralCounter
@@ -519,7 +519,7 @@ Partial Friend Class frmMeasurementTCOTest
                     lblStatus_3.Text = "Measuring..."
 
                     If USBDeviceSendRead(gintDevice_Completed, gstrUSBDeviceName(gintDevice_Completed), 115000) Then
-                        USBSendData(gintDevice_Completed, Chr(2) & strMeasurementCommand(1) & Format(USBCommGlobal.Checksum(strMeasurementCommand(1)), "000") & Chr(3))
+                        USBSendData(gintDevice_Completed, Chr(STX) & strMeasurementCommand(1) & Format(USBCommGlobal.Checksum(strMeasurementCommand(1)), "000") & Chr(ETX))
                     End If
                 Else
                     If gclsCurrentMeasurement.RMSValue(gintCurrentMeasPositionNo, 1) >= 0 And gclsCurrentMeasurement.RMSValue(gintCurrentMeasPositionNo, 2) >= 0 Then   'measure time control
@@ -551,7 +551,7 @@ Partial Friend Class frmMeasurementTCOTest
                             gclsCurrentMeasurement.RMSValue(gintCurrentMeasPositionNo, 2) = -1
                             USBCountISL(gintDevice_Completed)
                             If USBDeviceSendRead(gintDevice_Completed, gstrUSBDeviceName(gintDevice_Completed), 115000) Then
-                                USBSendData(gintDevice_Completed, Chr(2) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(3))
+                                USBSendData(gintDevice_Completed, Chr(STX) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(ETX))
                             End If
                         Else
                             If blnNoReply(gintDevice_Completed) Or blnNg(gintDevice_Completed) Then
@@ -559,7 +559,7 @@ Partial Friend Class frmMeasurementTCOTest
                                 blnNg(gintDevice_Completed) = False
                                 USBCountISL(gintDevice_Completed)
                                 If USBDeviceSendRead(gintDevice_Completed, gstrUSBDeviceName(gintDevice_Completed), 115000) Then
-                                    USBSendData(gintDevice_Completed, Chr(2) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(3))
+                                    USBSendData(gintDevice_Completed, Chr(STX) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(ETX))
                                 End If
                             End If
                         End If
@@ -595,14 +595,14 @@ Partial Friend Class frmMeasurementTCOTest
                                 gclsCurrentMeasurement.RMSValue(gintCurrentMeasPositionNo, 2) = -1
                                 USBCountISL(gintDevice_Completed)
                                 If USBDeviceSendRead(gintDevice_Completed, gstrUSBDeviceName(gintDevice_Completed), 115000) Then
-                                    USBSendData(gintDevice_Completed, Chr(2) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(3))
+                                    USBSendData(gintDevice_Completed, Chr(STX) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(ETX))
                                 End If
                             Else
                                 If blnNoReply(gintDevice_Completed) Or blnNg(gintDevice_Completed) Then
                                     blnNoReply(gintDevice_Completed) = False
                                     USBCountISL(gintDevice_Completed)
                                     If USBDeviceSendRead(gintDevice_Completed, gstrUSBDeviceName(gintDevice_Completed), 115000) Then
-                                        USBSendData(gintDevice_Completed, Chr(2) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(3))
+                                        USBSendData(gintDevice_Completed, Chr(STX) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(ETX))
                                         blnNoReplyCheck(gintDevice_Completed) = True
                                         ltestSingle = Now
                                     End If
@@ -617,7 +617,7 @@ Partial Friend Class frmMeasurementTCOTest
                         ' Only a successful send sets blnNoReplyCheck, so a failed open is retried
                         ' on the next pass.
                         If USBDeviceSendRead(gintDevice_Completed, gstrUSBDeviceName(gintDevice_Completed), 115000) Then
-                            USBSendData(gintDevice_Completed, Chr(2) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(3))
+                            USBSendData(gintDevice_Completed, Chr(STX) & strMeasurementCommand(intCommStep(gintDevice_Completed)) & Format(USBCommGlobal.Checksum(strMeasurementCommand(intCommStep(gintDevice_Completed))), "000") & Chr(ETX))
                             blnNoReplyCheck(gintDevice_Completed) = True
                             ltestSingle = Now
                         End If
