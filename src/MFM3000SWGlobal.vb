@@ -814,7 +814,7 @@ Module MFM3000SWGlobal
 
         Dim llngLength As Integer
         Dim lnum As Byte
-        Dim lstrSendDummy As String = Nothing
+        Dim lstrReceived As String = Nothing
         Dim lintStpPos As Integer = 0
 
         Try
@@ -829,15 +829,15 @@ Module MFM3000SWGlobal
                     If FT_RxQ_Bytes > 0 Then
                         ' The buffer is one byte larger than the queue holds; FT_Read_String fills
                         ' at most FT_RxQ_Bytes of it.
-                        lstrSendDummy = Space(FT_RxQ_Bytes + 1)
-                        FT_Status = FT_Read_String(FT_CurrentHandle(gintCurrentDeviceNo), lstrSendDummy, FT_RxQ_Bytes, llngLength)
+                        lstrReceived = Space(FT_RxQ_Bytes + 1)
+                        FT_Status = FT_Read_String(FT_CurrentHandle(gintCurrentDeviceNo), lstrReceived, FT_RxQ_Bytes, llngLength)
                         lintStpPos = 4
                         If FT_Status = FT_OK Then
                             lintStpPos = 5
                             'Response from MFM instrument
-                            gstrMessageReceived = gstrMessageReceived & Left(lstrSendDummy, llngLength)  'Concatinate current received buffer (if something from before is unprocessed)
+                            gstrMessageReceived = gstrMessageReceived & Left(lstrReceived, llngLength)  'Concatinate current received buffer (if something from before is unprocessed)
                             If gflagCommLogging = True Then
-                                CommLogWrite("Receive: " & lstrSendDummy)
+                                CommLogWrite("Receive: " & lstrReceived)
                             End If
 
                             Dim STXPos As Integer = InStr(gstrMessageReceived, gcControlSTX)

@@ -29,7 +29,7 @@ Partial Friend Class frmMeasurementTCOTest
     Private mintTurntablePosNo As Integer
     Private mflagTrjectoryStop As Boolean
     Private mflagRedButtonStop As Boolean
-    Private mflambdaActive As Boolean
+    Private mflagGreenLightOn As Boolean
 
 #End Region
 
@@ -427,9 +427,9 @@ Partial Friend Class frmMeasurementTCOTest
         Static intTimerTicks As Integer
         Static flagBitDone As Boolean
 
-        ' mflambdaActive is True only while the tick has the green light on, so presses are
+        ' mflagGreenLightOn is True only while the tick has the green light on, so presses are
         ' ignored while the light is off.
-        If gclsUSB4761Module.GreenButtonState And mflambdaActive Then
+        If gclsUSB4761Module.GreenButtonState And mflagGreenLightOn Then
             intNumberofMoves = intNumberofMoves + 1
             If intNumberofMoves >= 5 Then
                 intNumberofMoves = 0
@@ -643,10 +643,10 @@ Partial Friend Class frmMeasurementTCOTest
             'if turntable not active and pos reached
             If Not mflagMovingForwards And (mflagActiveTCOTest And btnContinue.Enabled Or Not mflagActiveTCOTest And Not mflagOutOfMeasPosition) Then
                 bResult = gclsUSB4761Module.GreenLight(True)
-                mflambdaActive = True
+                mflagGreenLightOn = True
             Else
                 bResult = gclsUSB4761Module.GreenLight(False)
-                mflambdaActive = False
+                mflagGreenLightOn = False
             End If
 
             'Turning on red light when the turntable is not in home and measurement position
