@@ -4,7 +4,7 @@ Imports System.Drawing.Imaging
 Imports BelreRio.PelsalixGlobal
 
 ''' <summary>
-''' J13 and J14: a stored measurement opened in the form of its standard, a position picked in the
+''' Spectrum and position graphs: a stored measurement opened in the form of its standard, a position picked in the
 ''' grid, the Spectrum or Graph button; then what the chart holds, draws and saves.
 ''' </summary>
 Public Class ChartTests

@@ -3,7 +3,7 @@ Imports BelreRio.PelsalixGlobal
 Imports BelreRio.MFMAccess
 
 ''' <summary>
-''' The database jobs (J1-J11, J22) run through the program's menus and forms on a database the
+''' The database jobs (create, attach, repair, new, applicant, open, edit, export) run through the program's menus and forms on a database the
 ''' program made; what the file then holds is read back through MFMAccess.
 ''' </summary>
 Public Class DatabaseTests
@@ -86,7 +86,6 @@ Public Class DatabaseTests
         frm.btnSearch.PerformClick()
     End Sub
 
-    ' J1
     <Fact>
     Public Sub CreateMakesNewDatabaseWithFullSchemaAndAttachesIt()
         Dim strPath = Path.Combine(Folder, "DbCreate.mdb")
@@ -101,7 +100,6 @@ Public Class DatabaseTests
         Assert.Equal(0, gclsApplicant.ItemCount)
     End Sub
 
-    ' J2
     <Fact>
     Public Sub AttachLoadsApplicantsAndMeasurementsOfTheChosenDatabase()
         Dim strPath = NewDatabase("DbAttach")
@@ -120,7 +118,6 @@ Public Class DatabaseTests
         Assert.False(File.Exists(Path.Combine(Application.StartupPath, "TempDB.mdb")))
     End Sub
 
-    ' J3
     <Fact>
     Public Sub RepairCompactsTheDatabaseAndKeepsItsData()
         StartProgram(NewDatabase("DbRepair"))
@@ -186,7 +183,6 @@ Public Class DatabaseTests
         Assert.Equal(8L, StoreMeasurement(1, "New hall", "Eva", "", 0, Now))
     End Sub
 
-    ' J4
     <Fact>
     Public Sub NewNormalSavesMeasurementWithPositions()
         StartProgram(NewDatabase("DbNewNormal"))
@@ -215,7 +211,6 @@ Public Class DatabaseTests
         Assert.Equal({"Front", "Back"}, Positions(clsMeas))
     End Sub
 
-    ' J5
     <Fact>
     Public Sub NewEN50366SavesMeasurementWithPositions()
         StartProgram(NewDatabase("DbNewEN50366"))
@@ -245,7 +240,7 @@ Public Class DatabaseTests
         Assert.Equal({"Left zone"}, Positions(clsMeas))
     End Sub
 
-    ' J6, J7: both ICNIRP standards use one form; the menu entry decides the standard stored.
+    ' Both ICNIRP standards use one form; the menu entry decides the standard stored.
     <Fact>
     Public Sub NewICNIRPPublicAndOccupationalSaveTheirStandards()
         StartProgram(NewDatabase("DbNewICNIRP"))
@@ -278,7 +273,6 @@ Public Class DatabaseTests
         Assert.Equal("Workshop", Stored(2).Description)
     End Sub
 
-    ' J8
     <Fact>
     Public Sub NewIEC62233SavesMeasurementWithPositions()
         StartProgram(NewDatabase("DbNewIEC62233"))
@@ -361,7 +355,6 @@ Public Class DatabaseTests
         Assert.Equal(2, Messages.Count)
     End Sub
 
-    ' J9
     <Fact>
     Public Sub ApplicantIsAddedChangedAndDeletedAndListedInNewForms()
         StartProgram(NewDatabase("DbApplicant"))
@@ -392,7 +385,6 @@ Public Class DatabaseTests
         Assert.Equal(0, gclsApplicant.ItemCount)
     End Sub
 
-    ' J10
     <Fact>
     Public Sub OpenListsMeasurementsAndOpensTheFormOfEachStandard()
         StartProgram(NewDatabase("DbOpen"))
@@ -456,7 +448,6 @@ Public Class DatabaseTests
         Assert.Equal({"D"}, GridColumn(dgrid, 1))
     End Sub
 
-    ' J11
     <Fact>
     Public Sub EditedMeasurementAndPositionsAreSaved()
         StartProgram(NewDatabase("DbEdit"))
@@ -494,7 +485,6 @@ Public Class DatabaseTests
         Assert.Equal({"Rear", "---", "Side"}, Positions(clsMeas))
     End Sub
 
-    ' J22
     <Fact>
     Public Sub ExportCurrentMeasurementWritesOneLinePerPosition()
         StartProgram(NewDatabase("DbExport"))

@@ -2,7 +2,7 @@ Imports System.Linq
 Imports BelreRio.PelsalixGlobal
 
 ''' <summary>
-''' The device jobs J12, J17, J18, J20, J21, J23, J24, J25 and the rules they rest on, against the
+''' The device jobs (measure, fetch, device form, erase, logging, export, import) and the rules they rest on, against the
 ''' instrument of the D2XX stand-in, whose state each test gives in a settings file. Behind the
 ''' device licence: the test sets gflagDeviceLicence itself.
 ''' </summary>
@@ -25,7 +25,7 @@ Public Class DeviceTests
 
     ''' <summary>
     ''' Starts the program with the instrument of these settings lines attached, as Main leaves
-    ''' it after J18 (device name, type and serial read from the registry).
+    ''' it after the device form (device name, type and serial read from the registry).
     ''' </summary>
     Private Sub StartWithInstrument(ByVal strDatabase As String, ParamArray astrSettings() As String)
         StartProgram(strDatabase)
@@ -55,7 +55,7 @@ Public Class DeviceTests
         Return Controls(ctlParent).OfType(Of T).First(Function(c) c.Name = strName)
     End Function
 
-    ''' <summary>J24: Import ▸ From Instrument until the fetch has ended; the .dat files it wrote.</summary>
+    ''' <summary>Import ▸ From Instrument until the fetch has ended; the .dat files it wrote.</summary>
     Private Function ImportFromInstrument() As String()
         For Each strOld In Directory.GetFiles(gstructConfig.MeasStoragePath, "*.dat")
             File.Delete(strOld)
@@ -110,7 +110,7 @@ Public Class DeviceTests
     End Function
 
     <Fact>
-    Public Sub J18_DeviceFormReadsSerialAndTypeAndOKWritesRegistry()
+    Public Sub DeviceFormReadsSerialAndTypeAndOKWritesRegistry()
         StartWithInstrument("", "SerialNo=4711", "InstrumentType=3000")
         gflagDeviceLicence = False
         gintSerialNo(0) = 0
@@ -137,7 +137,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J12_MeasureFillsPositionAndSaveStoresBandAndValues()
+    Public Sub MeasureFillsPositionAndSaveStoresBandAndValues()
         StartWithInstrument(NewDatabase("Device12"), "RMS=250", "Frequency=50", "LowFreq=5", "HighFreq=400000")
         Dim frmMeasurement = OpenNormalMeasurement()
         Dim dgridPositions = Child(Of DataGridView)(frmMeasurement, "dgridPositions")
@@ -179,7 +179,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J24_ImportWritesStoredSpectraToDatFileAndErasesMemory()
+    Public Sub ImportWritesStoredSpectraToDatFileAndErasesMemory()
         StartWithInstrument("", "Stored=20240115100000,1,120,50", "Stored=20240115110000,2,35.5,60")
         Dim astrFiles = ImportFromInstrument()
         Assert.Equal("Loading done!", Child(Of Label)(gfrmMFMStorageFetch, "lblStatus").Text)
@@ -196,7 +196,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J17_FetchListsDatFileAndCopyAppendsPositions()
+    Public Sub FetchListsDatFileAndCopyAppendsPositions()
         StartWithInstrument(NewDatabase("Device17"), "Stored=20240115100000,1,120,50", "Stored=20240115110000,1,480,16.7")
         Dim strDat = ImportFromInstrument().Single()
         gfrmMFMStorageFetch.Close()
@@ -231,7 +231,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J23_ExportStoredMeasurementWritesTextOfItsSpectra()
+    Public Sub ExportStoredMeasurementWritesTextOfItsSpectra()
         StartWithInstrument("", "Stored=20240115100000,1,120,50", "Stored=20240115110000,2,35.5,60")
         Dim strDat = ImportFromInstrument().Single()
         Dim strTxt = Path.Combine(gstructConfig.MeasStoragePath, "Stored.txt")
@@ -258,7 +258,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J25_LowSpectrumImportWritesFrequencyValueLines()
+    Public Sub LowSpectrumImportWritesFrequencyValueLines()
         StartWithInstrument("", "RMS=100", "Frequency=50")
         Dim strFile = Path.Combine(gstructConfig.MeasStoragePath, "Low.txt")
         Assert.Equal("Done!", ImportLowSpectrum(strFile))
@@ -285,7 +285,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J20_EraseClosesOnAcknowledgeWithMemoryEmpty()
+    Public Sub EraseClosesOnAcknowledgeWithMemoryEmpty()
         StartWithInstrument("", "Stored=20240115100000,1,120,50")
         Assert.NotEmpty(MFM3000Simulator.Stored)
         EraseMemory()
@@ -304,7 +304,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub J21_CommLogGetsSendAndReceiveLinesWhileLoggingIsOn()
+    Public Sub CommLogGetsSendAndReceiveLinesWhileLoggingIsOn()
         StartWithInstrument("")
         Dim strLog = Path.Combine(Application.StartupPath, "Comm.log")
         If File.Exists(strLog) Then File.Delete(strLog)

@@ -2,7 +2,7 @@ Imports System.Linq
 Imports BelreRio.PelsalixGlobal
 
 ''' <summary>
-''' J15: Printout on a measurement form, the spectrum graph and the position graph. The print dialog
+''' Printout on a measurement form, the spectrum graph and the position graph. The print dialog
 ''' is accepted with the default printer, the cups-pdf printer of stubs/printer.sh, and the PDF it
 ''' writes into ~/PDF is read with pdftotext and pdfinfo.
 ''' </summary>

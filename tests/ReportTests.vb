@@ -4,7 +4,7 @@ Imports DocumentFormat.OpenXml.Packaging
 Imports W = DocumentFormat.OpenXml.Wordprocessing
 
 ''' <summary>
-''' J16: a stored measurement opened in the form of its standard, Report, the template and report
+''' Reports: a stored measurement opened in the form of its standard, Report, the template and report
 ''' chosen in the report form's dialogs, Create Report; then the report file is read.
 ''' </summary>
 Public Class ReportTests
