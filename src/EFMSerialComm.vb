@@ -22,7 +22,7 @@ Friend Class EFMSerialComm
     Private strReceiveBuffer As String
     Private ReadOnly objReceiveLock As New Object
     Private flagOnline As Boolean
-    Private bytSerialCommErrorCount As Byte
+    Private intSerialCommErrorCount As Integer
     Private bytDataRequestValue As Byte
 
     Structure structMeasConfigDataType
@@ -300,7 +300,6 @@ Friend Class EFMSerialComm
         Static dtstartCommTimeOut As Date
         Static flagCMbusy As Boolean
         Static flagSerialWaitingForResult As Boolean
-        Static intSerialCommErrorCount As Integer
         Static flagCommunicationError As Boolean
         Dim strMyName As String = strMeName & "_SerialCommunicationTimer"
         Dim intTimeOut As Integer
@@ -317,7 +316,6 @@ Friend Class EFMSerialComm
                     flagCMbusy = False
                     flagSerialWaitingForResult = False
                     intSerialCommErrorCount += 1
-                    bytSerialCommErrorCount = CByte(Math.Min(intSerialCommErrorCount, Byte.MaxValue))
                     ' Three time-outs in a row mark a communication error. It is cleared only when
                     ' ReadMeasValues succeeds.
                     If intSerialCommErrorCount >= 3 Then
@@ -343,7 +341,6 @@ Friend Class EFMSerialComm
                     dtstartCommTimeOut = DateAndTime.Now
                 ElseIf Not String.IsNullOrEmpty(strReply) AndAlso ReadMeasValues(strReply) Then
                     intSerialCommErrorCount = 0
-                    bytSerialCommErrorCount = 0
                     flagCommunicationError = False
                     flagCMbusy = True
                     flagSerialWaitingForResult = False
@@ -474,7 +471,7 @@ Friend Class EFMSerialComm
 
     Friend ReadOnly Property CommErrorCount() As Integer
         Get
-            Return bytSerialCommErrorCount
+            Return intSerialCommErrorCount
         End Get
     End Property
 
