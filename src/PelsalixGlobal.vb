@@ -471,7 +471,8 @@ Module PelsalixGlobal
         ' The splash is hidden whether startup succeeded or failed.
         objSplash.Hide()
 
-        Application.Run(gfrmMain)
+        ' Without a main window there is nothing to run, and the program ends.
+        If Not gfrmMain Is Nothing Then Application.Run(gfrmMain)
 
     End Sub
 

@@ -58,6 +58,29 @@ Public Class StartProcessTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OKOnTheReportLicenceMessageEndsTheStart()
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Pelsalix\MFM3000", False)
+        ' Ends the message loop if Main is left in one with no window.
+        Dim blnLeftRunning = False
+        Dim tmrStop As New Timer With {.Interval = 3000}
+        AddHandler tmrStop.Tick, Sub()
+                                     blnLeftRunning = True
+                                     tmrStop.Stop()
+                                     Application.ExitThread()
+                                 End Sub
+        tmrStop.Start()
+        Try
+            Answer("OK")
+            Main()
+            tmrStop.Stop()
+            Assert.Contains("MFMReport.lic", Messages.Single())
+            Assert.False(blnLeftRunning)
+        Finally
+            StopProgram()
+        End Try
+    End Sub
+
 End Class
 
 Public Class MenuTests
