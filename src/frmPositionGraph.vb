@@ -459,6 +459,9 @@ Friend Class frmPositionGraph
         Catch ex As Exception
             ErrorLogWrite(strFuncName, ex.Source & ": " & ex.GetType.ToString & "/" & ex.Message)
             MessageBox.Show(LanguageGlobal.gstrLge_UnexpectedError & ":" & ex.GetType.ToString & "/" & ex.Message & "/" & strFuncName, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ' Releases TempPicture.gif, so that the print button can delete it.
+            imgPicture.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -499,11 +502,11 @@ Friend Class frmPositionGraph
             'Show dialog
             If SaveFileDialog.ShowDialog = DialogResult.OK _
             AndAlso Len(SaveFileDialog.FileName) > 0 Then
-                'Delete file with same name, if any
-                If Dir(SaveFileDialog.FileName) <> "" Then Kill(SaveFileDialog.FileName)
+                'Delete file with same name, if any, when one of the three formats is written to it
+                If Dir(SaveFileDialog.FileName) <> "" And (InStr(UCase(SaveFileDialog.FileName), ".BMP") > 0 Or InStr(UCase(SaveFileDialog.FileName), ".GIF") > 0 Or InStr(UCase(SaveFileDialog.FileName), ".JPG") > 0) Then Kill(SaveFileDialog.FileName)
                 ' The format is found by searching the whole upper-cased name for each extension.
-                ' A name that contains none of the three writes nothing, even though any existing
-                ' file of that name has already been deleted.
+                ' A name that contains none of the three writes nothing and keeps any existing file
+                ' of that name.
                 If TChart1.Visible Then
                     'Save Bitmap File
                     If InStr(UCase(SaveFileDialog.FileName), ".BMP") > 0 Then

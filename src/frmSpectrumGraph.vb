@@ -411,7 +411,8 @@ Friend Class frmSpectrumGraph
             mstrMsgBoxText = LanguageGlobal.gstrLge_UnexpectedError & ":" & exp.GetType.ToString & "/" & exp.Message & "/" & mconstrProcName
             MessageBox.Show(mstrMsgBoxText, "MFM 3000 Software", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-
+            ' Releases TempPicture.gif, so that btnPrintout_Click can delete it.
+            mimageForGraph.Dispose()
         End Try
 
     End Sub
@@ -524,8 +525,9 @@ Friend Class frmSpectrumGraph
 
 			If SaveFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 				If Len(SaveFileDialog.FileName) > 0 Then
-					' The existing file is removed only after OverwritePrompt has confirmed it.
-					If Dir(SaveFileDialog.FileName) <> "" Then Kill(SaveFileDialog.FileName)
+					' The existing file is removed only after OverwritePrompt has confirmed it, and only
+					' when the name holds one of the extensions exported below.
+					If Dir(SaveFileDialog.FileName) <> "" And (InStr(UCase(SaveFileDialog.FileName), ".BMP") > 0 Or InStr(UCase(SaveFileDialog.FileName), ".GIF") > 0 Or InStr(UCase(SaveFileDialog.FileName), ".JPG") > 0) Then Kill(SaveFileDialog.FileName)
 
 					' The format is chosen by searching the upper-cased name for each extension,
 					' not from FilterIndex. A name containing several of them is exported once per

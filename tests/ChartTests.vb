@@ -84,6 +84,15 @@ Public Class ChartTests
         Return strFile
     End Function
 
+    ''' <summary>An existing file chosen under a name with none of the three image extensions: nothing is exported and the file stays.</summary>
+    Private Sub AssertKeptByImageSave(ByVal frm As Form)
+        Dim strFile = Path.Combine(Folder, "Chart.png")
+        File.WriteAllText(strFile, "kept")
+        Answer(strFile, "OK")
+        ClickButton(frm, "btnImageSave")
+        Assert.Equal("kept", File.ReadAllText(strFile))
+    End Sub
+
     Private Function LabelTexts(ByVal objAxis As Steema.TeeChart.Axis) As String()
         Return objAxis.Labels.Items.Select(Function(i) i.Text).ToArray()
     End Function
@@ -138,6 +147,7 @@ Public Class ChartTests
         AssertImage(SaveImage(gfrmSpectrumGraph, "ChartSpectrum.bmp"), ImageFormat.Bmp, tchSpectrum)
         AssertImage(SaveImage(gfrmSpectrumGraph, "ChartSpectrum.gif"), ImageFormat.Gif, tchSpectrum)
         AssertImage(SaveImage(gfrmSpectrumGraph, "ChartSpectrum.jpg"), ImageFormat.Jpeg, tchSpectrum)
+        AssertKeptByImageSave(gfrmSpectrumGraph)
 
         ' Another row picked, then Reset: the chart shows that position alone.
         ClickPosition(frmMeasurement, 1)
@@ -174,6 +184,7 @@ Public Class ChartTests
         Assert.True(frmGraph.TChart2.Visible)
         Assert.Equal(500.0, CDbl(Points(frmGraph.TChart2, "YData")(4)))
         AssertImage(SaveImage(frmGraph, "ChartTime.jpg"), ImageFormat.Jpeg, frmGraph.TChart2)
+        AssertKeptByImageSave(frmGraph)
     End Sub
 
     <Fact>
